@@ -1,0 +1,149 @@
+Partial Public Class Order_DetailsList
+    Inherits System.Windows.Forms.Form
+#Region " Windows Form Designer generated code "
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not components Is Nothing Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdDelete As System.Windows.Forms.Button
+    Friend WithEvents cmdNew As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents cmdDetail As System.Windows.Forms.Button
+    Friend WithEvents lvwOrder_Details As System.Windows.Forms.ListView
+    Friend WithEvents cmdRefresh As System.Windows.Forms.Button
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.cmdRefresh = New System.Windows.Forms.Button()
+        Me.lvwOrder_Details = New System.Windows.Forms.ListView()
+        Me.cmdDetail = New System.Windows.Forms.Button()
+        Me.lblTotal = New System.Windows.Forms.Label()
+        Me.cmdClose = New System.Windows.Forms.Button()
+        Me.cmdDelete = New System.Windows.Forms.Button()
+        Me.cmdNew = New System.Windows.Forms.Button()
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Location = New System.Drawing.Point(8, 4)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(552, 380)
+        Me.TabControl1.TabIndex = 0
+        Me.TabControl1.Controls.AddRange(New System.Windows.Forms.Control() {Me.TabPage1})
+        '
+        'TabPage1
+        '
+        Me.TabPage1.Controls.AddRange(New System.Windows.Forms.Control() {Me.cmdRefresh, Me.lvwOrder_Details, Me.cmdDetail, Me.lblTotal, Me.cmdClose, Me.cmdDelete, Me.cmdNew})
+        Me.TabPage1.Location = New System.Drawing.Point(0, 25)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Size = New System.Drawing.Size(552, 355)
+        Me.TabPage1.TabIndex = 3
+        Me.TabPage1.Text = "Order_Details List"
+        '
+        'cmdRefresh
+        '
+        Me.cmdRefresh.Location = New System.Drawing.Point(248, 8)
+        Me.cmdRefresh.Name = "cmdRefresh"
+        Me.cmdRefresh.Size = New System.Drawing.Size(56, 24)
+        Me.cmdRefresh.TabIndex = 16
+        Me.cmdRefresh.Text = "&Refresh"
+        '
+        'lvwOrder_Details
+        '
+        Me.lvwOrder_Details.AllowColumnReorder = True
+        Me.lvwOrder_Details.CheckBoxes = True
+        Me.lvwOrder_Details.FullRowSelect = True
+        Me.lvwOrder_Details.GridLines = True
+        Me.lvwOrder_Details.Location = New System.Drawing.Point(8, 36)
+        Me.lvwOrder_Details.Name = "lvwOrder Details"
+        Me.lvwOrder_Details.Size = New System.Drawing.Size(536, 312)
+        Me.lvwOrder_Details.Sorting = System.Windows.Forms.SortOrder.Ascending
+        Me.lvwOrder_Details.TabIndex = 15
+        Me.lvwOrder_Details.View = System.Windows.Forms.View.Details
+        '
+        'cmdDetail
+        '
+        Me.cmdDetail.Location = New System.Drawing.Point(308, 8)
+        Me.cmdDetail.Name = "cmdDetail"
+        Me.cmdDetail.Size = New System.Drawing.Size(56, 24)
+        Me.cmdDetail.TabIndex = 14
+        Me.cmdDetail.Text = "&Detail"
+        '
+        'lblTotal
+        '
+        Me.lblTotal.Location = New System.Drawing.Point(32, 16)
+        Me.lblTotal.Name = "lblTotal"
+        Me.lblTotal.Size = New System.Drawing.Size(104, 16)
+        Me.lblTotal.TabIndex = 13
+        Me.lblTotal.Text = "0 record(s)"
+        Me.lblTotal.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'cmdClose
+        '
+        Me.cmdClose.Location = New System.Drawing.Point(488, 8)
+        Me.cmdClose.Name = "cmdClose"
+        Me.cmdClose.Size = New System.Drawing.Size(56, 24)
+        Me.cmdClose.TabIndex = 12
+        Me.cmdClose.Text = "&Close"
+        '
+        'cmdDelete
+        '
+        Me.cmdDelete.Location = New System.Drawing.Point(428, 8)
+        Me.cmdDelete.Name = "cmdDelete"
+        Me.cmdDelete.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.cmdDelete.Size = New System.Drawing.Size(56, 24)
+        Me.cmdDelete.TabIndex = 11
+        Me.cmdDelete.Text = "De&lete"
+        '
+        'cmdNew
+        '
+        Me.cmdNew.Location = New System.Drawing.Point(368, 8)
+        Me.cmdNew.Name = "cmdNew"
+        Me.cmdNew.Size = New System.Drawing.Size(56, 24)
+        Me.cmdNew.TabIndex = 10
+        Me.cmdNew.Text = "&New"
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
+        Me.ImageList1.ImageSize = New System.Drawing.Size(16, 16)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'Order_DetailsList
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(568, 393)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.TabControl1})
+        Me.MaximizeBox = False
+        Me.Font = New System.Drawing.Font("Verdana", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.World, CType(0, Byte))
+        Me.Name = "Order_DetailsList"
+        Me.Text = "Order_DetailsList"
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+#End Region
+End Class
