@@ -71,7 +71,7 @@ Public Class clsEmployees
 
             For i = 1 To LenMessage
                 VK = Asc(Mid(Cle, (i Mod LenVK) - (LenVK * ((i Mod LenVK) = 0)), 1))
-                Mid$(Text_, i, 1) = Chr$(Asc(Mid$(Text_, i, 1)) Xor VK)
+                Mid$(Text_, i, 1) = Chr(Asc(Mid$(Text_, i, 1)) Xor VK)
             Next
 
             QuareRixEncrypt = Text_
