@@ -422,7 +422,7 @@ ByVal arrTablesDone As String) As String
                 End If
             Else
                 Dim strDBName As String
-                strDBName = Mid(strDB, InStrRev(strDB, "\", , CompareMethod.Text) + 1, Len(strDB))
+                strDBName = Mid(strDB, InStrRev(strDB, IO.Path.DirectorySeparatorChar, , CompareMethod.Text) + 1, Len(strDB))
                 If Not LCase(strDBName) = "pubs.mdb" And Not LCase(strDBName) = "northwind.mdb" And Not LCase(strDBName) = "biblio.mdb" Then
                     MsgBox("This demo system is limited to the 'pubs' and 'northwind' database(s).", MsgBoxStyle.Critical)
                     Return False

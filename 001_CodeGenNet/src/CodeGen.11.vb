@@ -222,10 +222,10 @@ Partial Public Class CodeGen
         ' Option Compare Text makes this comparison case-insensitive, so "microsoft access" also
         ' takes the Jet branch.
         If DBType = DB_ACCESS Then
-            ' Keeps only the text after the last backslash, so "C:\data\shop.mdb" becomes
-            ' "shop.mdb". With no backslash InStrRev gives 0 and the whole name is kept. The
+            ' Keeps only the text after the last directory separator, so "C:\data\shop.mdb" becomes
+            ' "shop.mdb". With no separator InStrRev gives 0 and the whole name is kept. The
             ' result is prefixed with the ACCESS_DB_DIR token as literal text.
-            myFilename = ACCESS_DB_DIR & Mid(Filename, InStrRev(Filename, "\") + 1, Len(Filename))
+            myFilename = ACCESS_DB_DIR & Mid(Filename, InStrRev(Filename, IO.Path.DirectorySeparatorChar) + 1, Len(Filename))
             ' The same security suffix is appended to the Jet string as to the SQL Server one.
             ' Catalog plays no part for Access files.
             Return "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & myFilename & mySecurity

@@ -107,9 +107,9 @@ Public Class frmCodeGen
                         If Len(txtProj.Text) < 1 Then
                             ' The project name defaults to the file's base name with dots
                             ' replaced, so "C:\data\sample.mdb" gives "sample_mdb". Without a
-                            ' backslash in the path, the name is left blank.
-                            If InStr(txtDBFilename.Text, "\") > 0 Then
-                                txtProj.Text = Replace((Mid(txtDBFilename.Text, InStrRev(txtDBFilename.Text, "\") + 1, Len(txtDBFilename.Text))), ".", "_")
+                            ' directory separator in the path, the name is left blank.
+                            If InStr(txtDBFilename.Text, IO.Path.DirectorySeparatorChar) > 0 Then
+                                txtProj.Text = Replace((Mid(txtDBFilename.Text, InStrRev(txtDBFilename.Text, IO.Path.DirectorySeparatorChar) + 1, Len(txtDBFilename.Text))), ".", "_")
                             End If
                         End If
                     Else
@@ -569,7 +569,7 @@ Public Class frmCodeGen
         txtPath.Text = FolderBrowserDialog1.SelectedPath
     End Sub
 
-    Private Sub txtProj_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtProj_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtProj.Leave
         FixProjectName()
     End Sub
 
@@ -863,9 +863,9 @@ Public Class frmCodeGen
     End Sub
 
     Private Sub cmdBrowserDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowserDB.Click
-        ' This is the executable's folder without a trailing backslash, so "C:\App\gen.exe" gives
+        ' This is the executable's folder without a trailing separator, so "C:\App\gen.exe" gives
         ' "C:\App".
-        OpenFileDialog1.InitialDirectory = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\") - 1)
+        OpenFileDialog1.InitialDirectory = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, IO.Path.DirectorySeparatorChar) - 1)
         If IO.File.Exists(txtDBFilename.Text) Then
             OpenFileDialog1.FileName = txtDBFilename.Text
         End If
@@ -879,8 +879,8 @@ Public Class frmCodeGen
     End Sub
 
     Private Sub cmdLoadSample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLoadSample.Click
-        ' Here the trailing backslash is kept, so "C:\App\gen.exe" gives "C:\App\northwind.mdb".
-        txtDBFilename.Text = Mid$(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\")) & "northwind.mdb"
+        ' Here the trailing separator is kept, so "C:\App\gen.exe" gives "C:\App\northwind.mdb".
+        txtDBFilename.Text = Mid$(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, IO.Path.DirectorySeparatorChar)) & "northwind.mdb"
         cmdConnectA.PerformClick()
     End Sub
 End Class

@@ -33,9 +33,9 @@ Public Class DataLib
         Get
             ' Get pathe from runtime path first by setting [#ACCESS_DB_DIR#] to current path
             If Len(RunTimePath) < 1 And InStr(RunTimeConn, ACCESS_DB_DIR) > 0 Then
-                ' Directory of the executable without a trailing backslash, e.g. C:\App\Sales.exe
+                ' Directory of the executable without a trailing separator, e.g. C:\App\Sales.exe
                 ' gives C:\App.
-                RunTimePath = Mid(System.Windows.Forms.Application.ExecutablePath, 1, InStrRev(System.Windows.Forms.Application.ExecutablePath, "\") - 1)
+                RunTimePath = Mid(System.Windows.Forms.Application.ExecutablePath, 1, InStrRev(System.Windows.Forms.Application.ExecutablePath, IO.Path.DirectorySeparatorChar) - 1)
             End If
             ' This also applies to a path set by the caller, so C:\App becomes C:\App\ and the
             ' placeholder expands to C:\App\Northwind.mdb.

@@ -5,7 +5,7 @@
 -- VARCHAR and TEXT String, DATETIME DateTime, CURRENCY Decimal, BIT Boolean, IMAGE Byte[].
 CREATE TABLE [Categories] (
   [CategoryID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [CategoryName] VARCHAR(15) NOT NULL,
+  [CategoryName] VARCHAR NOT NULL,
   [Description] TEXT,
   [Picture] IMAGE);
 INSERT INTO [Categories] VALUES (1, 'Beverages', 'Soft drinks, coffees, teas, beers, and ales', NULL);
@@ -13,17 +13,17 @@ INSERT INTO [Categories] VALUES (2, 'Condiments', 'Sweet and savory sauces, reli
 INSERT INTO [Categories] VALUES (3, 'Confections', 'Desserts, candies, and sweet breads', NULL);
 
 CREATE TABLE [Customers] (
-  [CustomerID] VARCHAR(5) PRIMARY KEY NOT NULL,
-  [CompanyName] VARCHAR(40) NOT NULL,
-  [ContactName] VARCHAR(30),
-  [ContactTitle] VARCHAR(30),
-  [Address] VARCHAR(60),
-  [City] VARCHAR(15),
-  [Region] VARCHAR(15),
-  [PostalCode] VARCHAR(10),
-  [Country] VARCHAR(15),
-  [Phone] VARCHAR(24),
-  [Fax] VARCHAR(24));
+  [CustomerID] VARCHAR PRIMARY KEY NOT NULL,
+  [CompanyName] VARCHAR NOT NULL,
+  [ContactName] VARCHAR,
+  [ContactTitle] VARCHAR,
+  [Address] VARCHAR,
+  [City] VARCHAR,
+  [Region] VARCHAR,
+  [PostalCode] VARCHAR,
+  [Country] VARCHAR,
+  [Phone] VARCHAR,
+  [Fax] VARCHAR);
 INSERT INTO [Customers] VALUES ('ALFKI', 'Alfreds Futterkiste', 'Maria Anders', 'Sales Representative', 'Obere Str. 57', 'Berlin', NULL, '12209', 'Germany', '030-0074321', '030-0076545');
 INSERT INTO [Customers] VALUES ('BONAP', 'Bon app''', 'Laurence Lebihan', 'Owner', '12, rue des Bouchers', 'Marseille', NULL, '13008', 'France', '91.24.45.40', '91.24.45.41');
 INSERT INTO [Customers] VALUES ('VINET', 'Vins et alcools Chevalier', 'Paul Henriot', 'Accounting Manager', '59 rue de l''Abbaye', 'Reims', NULL, '51100', 'France', '26.47.15.10', '26.47.15.11');
@@ -31,19 +31,19 @@ INSERT INTO [Customers] VALUES ('TOMSP', 'Toms Spezialitaeten', 'Karin Josephs',
 
 CREATE TABLE [Employees] (
   [EmployeeID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [LastName] VARCHAR(20) NOT NULL,
-  [FirstName] VARCHAR(10) NOT NULL,
-  [Title] VARCHAR(30),
-  [TitleOfCourtesy] VARCHAR(25),
+  [LastName] VARCHAR NOT NULL,
+  [FirstName] VARCHAR NOT NULL,
+  [Title] VARCHAR,
+  [TitleOfCourtesy] VARCHAR,
   [BirthDate] DATETIME,
   [HireDate] DATETIME,
-  [Address] VARCHAR(60),
-  [City] VARCHAR(15),
-  [Region] VARCHAR(15),
-  [PostalCode] VARCHAR(10),
-  [Country] VARCHAR(15),
-  [HomePhone] VARCHAR(24),
-  [Extension] VARCHAR(4),
+  [Address] VARCHAR,
+  [City] VARCHAR,
+  [Region] VARCHAR,
+  [PostalCode] VARCHAR,
+  [Country] VARCHAR,
+  [HomePhone] VARCHAR,
+  [Extension] VARCHAR,
   [Photo] IMAGE,
   [Notes] TEXT,
   [ReportsTo] INT);
@@ -53,24 +53,24 @@ INSERT INTO [Employees] VALUES (3, 'Leverling', 'Janet', 'Sales Representative',
 
 CREATE TABLE [Shippers] (
   [ShipperID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [CompanyName] VARCHAR(40) NOT NULL,
-  [Phone] VARCHAR(24));
+  [CompanyName] VARCHAR NOT NULL,
+  [Phone] VARCHAR);
 INSERT INTO [Shippers] VALUES (1, 'Speedy Express', '(503) 555-9831');
 INSERT INTO [Shippers] VALUES (2, 'United Package', '(503) 555-3199');
 INSERT INTO [Shippers] VALUES (3, 'Federal Shipping', '(503) 555-9931');
 
 CREATE TABLE [Suppliers] (
   [SupplierID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [CompanyName] VARCHAR(40) NOT NULL,
-  [ContactName] VARCHAR(30),
-  [ContactTitle] VARCHAR(30),
-  [Address] VARCHAR(60),
-  [City] VARCHAR(15),
-  [Region] VARCHAR(15),
-  [PostalCode] VARCHAR(10),
-  [Country] VARCHAR(15),
-  [Phone] VARCHAR(24),
-  [Fax] VARCHAR(24),
+  [CompanyName] VARCHAR NOT NULL,
+  [ContactName] VARCHAR,
+  [ContactTitle] VARCHAR,
+  [Address] VARCHAR,
+  [City] VARCHAR,
+  [Region] VARCHAR,
+  [PostalCode] VARCHAR,
+  [Country] VARCHAR,
+  [Phone] VARCHAR,
+  [Fax] VARCHAR,
   [HomePage] TEXT);
 INSERT INTO [Suppliers] VALUES (1, 'Exotic Liquids', 'Charlotte Cooper', 'Purchasing Manager', '49 Gilbert St.', 'London', NULL, 'EC1 4SD', 'UK', '(171) 555-2222', NULL, NULL);
 INSERT INTO [Suppliers] VALUES (2, 'New Orleans Cajun Delights', 'Shelley Burke', 'Order Administrator', 'P.O. Box 78934', 'New Orleans', 'LA', '70117', 'USA', '(100) 555-4822', NULL, '#CAJUN.HTM#');
@@ -78,10 +78,10 @@ INSERT INTO [Suppliers] VALUES (3, 'Grandma Kelly''s Homestead', 'Regina Murphy'
 
 CREATE TABLE [Products] (
   [ProductID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [ProductName] VARCHAR(40) NOT NULL,
+  [ProductName] VARCHAR NOT NULL,
   [SupplierID] INT,
   [CategoryID] INT,
-  [QuantityPerUnit] VARCHAR(20),
+  [QuantityPerUnit] VARCHAR,
   [UnitPrice] CURRENCY,
   [UnitsInStock] SMALLINT,
   [UnitsOnOrder] SMALLINT,
@@ -95,19 +95,19 @@ INSERT INTO [Products] VALUES (5, 'Grandma''s Boysenberry Spread', 3, 2, '12 - 8
 
 CREATE TABLE [Orders] (
   [OrderID] INTEGER PRIMARY KEY AUTOINCREMENT,
-  [CustomerID] VARCHAR(5),
+  [CustomerID] VARCHAR,
   [EmployeeID] INT,
   [OrderDate] DATETIME,
   [RequiredDate] DATETIME,
   [ShippedDate] DATETIME,
   [ShipVia] INT,
   [Freight] CURRENCY,
-  [ShipName] VARCHAR(40),
-  [ShipAddress] VARCHAR(60),
-  [ShipCity] VARCHAR(15),
-  [ShipRegion] VARCHAR(15),
-  [ShipPostalCode] VARCHAR(10),
-  [ShipCountry] VARCHAR(15));
+  [ShipName] VARCHAR,
+  [ShipAddress] VARCHAR,
+  [ShipCity] VARCHAR,
+  [ShipRegion] VARCHAR,
+  [ShipPostalCode] VARCHAR,
+  [ShipCountry] VARCHAR);
 INSERT INTO [Orders] VALUES (10248, 'VINET', 3, '1996-07-04 00:00:00', '1996-08-01 00:00:00', '1996-07-16 00:00:00', 3, 32.38, 'Vins et alcools Chevalier', '59 rue de l''Abbaye', 'Reims', NULL, '51100', 'France');
 INSERT INTO [Orders] VALUES (10249, 'TOMSP', 1, '1996-07-05 00:00:00', '1996-08-16 00:00:00', '1996-07-10 00:00:00', 1, 11.61, 'Toms Spezialitaeten', 'Luisenstr. 48', 'Muenster', NULL, '44087', 'Germany');
 INSERT INTO [Orders] VALUES (10250, 'ALFKI', 2, '1996-07-08 00:00:00', '1996-08-05 00:00:00', NULL, 2, 65.83, 'Alfreds Futterkiste', 'Obere Str. 57', 'Berlin', NULL, '12209', 'Germany');

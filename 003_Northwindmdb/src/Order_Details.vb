@@ -7,7 +7,7 @@ Public Class Order_Details
     Dim strKeyValue As String
     Public strKeyName As String = "OrderID"
     Public strKeyType As String = "Int32"
-    Public strEntity As String = "Order_Details"
+    Public strEntity As String = "[Order Details]"
 
     Public Property KeyValue() As Long
         Get
@@ -53,7 +53,7 @@ Public Class Order_Details
 
             SetFieldBindings(txtOrderID, myOrder_Details, "OrderID", "OrderID", "long")
             SetFieldBindings(txtProductID, myOrder_Details, "ProductID", "ProductID", "long")
-            SetFieldBindings(txtUnitPrice, myOrder_Details, "UnitPrice", "UnitPrice", "long")
+            SetFieldBindings(txtUnitPrice, myOrder_Details, "UnitPrice", "UnitPrice", "money")
             SetFieldBindings(txtQuantity, myOrder_Details, "Quantity", "Quantity", "long")
             SetFieldBindings(txtDiscount, myOrder_Details, "Discount", "Discount", "long")
 

@@ -13,7 +13,7 @@ Partial Public Class Order_DetailsList
 
     Public strKeyName As String = "OrderID"
     Public strKeyType As String = "Int32"
-    Public strEntity As String = "Order_Details"
+    Public strEntity As String = "[Order Details]"
     Public Property KeyName() As String
         Get
             Return strKeyName

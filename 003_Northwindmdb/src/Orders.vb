@@ -81,7 +81,7 @@ Public Class Orders
             SetFieldBindings(txtRequiredDate, myOrders, "RequiredDate", "RequiredDate", "text")
             SetFieldBindings(txtShippedDate, myOrders, "ShippedDate", "ShippedDate", "text")
             SetFieldBindings(txtShipVia, myOrders, "ShipVia", "ShipVia", "long")
-            SetFieldBindings(txtFreight, myOrders, "Freight", "Freight", "long")
+            SetFieldBindings(txtFreight, myOrders, "Freight", "Freight", "money")
             SetFieldBindings(txtShipName, myOrders, "ShipName", "ShipName", "text")
             SetFieldBindings(txtShipAddress, myOrders, "ShipAddress", "ShipAddress", "text")
             SetFieldBindings(txtShipCity, myOrders, "ShipCity", "ShipCity", "text")

@@ -70,8 +70,9 @@ Module P3_UI_Module
 
         ' this portion adds a binding to 'tag', if used
         If strTag.Length > 0 Then
-            ' This is a second binding on the same control, to a different field, held in Tag.
-            thisControl.DataBindings.Add("Tag", thisDataSource, strTag)
+            ' This is a second binding on the same control, to a different field, held in Tag. It
+            ' only shows the field: written back, its old value would undo an edit of the Text.
+            thisControl.DataBindings.Add("Tag", thisDataSource, strTag, False, DataSourceUpdateMode.Never)
         End If
 
     End Sub
@@ -422,9 +423,9 @@ Module P3_UI_Module
             Dim SQL As String
             Dim dbLib As New DataLib()
 
-            ' The comparison is case-sensitive, unlike SetFieldBindings. Only exactly "string",
-            ' "char" or "datetime" is quoted; any other type is treated as numeric.
-            If (strKeyType = "string") Or (strKeyType = "char") Or (strKeyType = "datetime") Then
+            ' As in SetFieldBindings, case does not matter. Only "string", "char" or "datetime" is
+            ' quoted; any other type is treated as numeric.
+            If (LCase(strKeyType) = "string") Or (LCase(strKeyType) = "char") Or (LCase(strKeyType) = "datetime") Then
                 ' Doubling single quotes keeps the value inside the literal, so O'Brien becomes
                 ' 'O''Brien'.
                 SQL = "DELETE FROM " & strEntity & " WHERE " & strKeyName & " = '" & Replace(strKeyValue, "'", "''") & "' "

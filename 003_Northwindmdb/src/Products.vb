@@ -50,7 +50,7 @@ Partial Public Class Products
             SetFieldBindings(Me.txtSupplierID, myProducts, "SupplierID", "SupplierID", "long")
             SetFieldBindings(Me.txtCategoryID, myProducts, "CategoryID", "CategoryID", "long")
             SetFieldBindings(Me.txtQuantityPerUnit, myProducts, "QuantityPerUnit", "QuantityPerUnit", "text")
-            SetFieldBindings(Me.txtUnitPrice, myProducts, "UnitPrice", "UnitPrice", "long")
+            SetFieldBindings(Me.txtUnitPrice, myProducts, "UnitPrice", "UnitPrice", "money")
             SetFieldBindings(Me.txtUnitsInStock, myProducts, "UnitsInStock", "UnitsInStock", "long")
             SetFieldBindings(Me.txtUnitsOnOrder, myProducts, "UnitsOnOrder", "UnitsOnOrder", "long")
             SetFieldBindings(Me.txtReorderLevel, myProducts, "ReorderLevel", "ReorderLevel", "long")

@@ -174,6 +174,17 @@ strSQL &= "Phone,"
 strSQL &= "Fax)"
 
             strSQL &= " SELECT"
+strSQL &= "'" & FixSQL(m_CustomerID) & "',"
+strSQL &= "'" & FixSQL(m_CompanyName) & "',"
+strSQL &= "'" & FixSQL(m_ContactName) & "',"
+strSQL &= "'" & FixSQL(m_ContactTitle) & "',"
+strSQL &= "'" & FixSQL(m_Address) & "',"
+strSQL &= "'" & FixSQL(m_City) & "',"
+strSQL &= "'" & FixSQL(m_Region) & "',"
+strSQL &= "'" & FixSQL(m_PostalCode) & "',"
+strSQL &= "'" & FixSQL(m_Country) & "',"
+strSQL &= "'" & FixSQL(m_Phone) & "',"
+strSQL &= "'" & FixSQL(m_Fax) & "'"
 
             objLocalDB.ExecuteSQL(strSQL)
 

@@ -1,0 +1,40 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Test helpers for what the programs do outside their own windows.</summary>
+Public Module Dialogs
+
+    ''' <summary>Runs action; each message box it shows is answered and its text kept.</summary>
+    Public Function Answering(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using timer As New Timer() With {.Interval = 50}
+            AddHandler timer.Tick,
+                Sub()
+                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                        texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                        box.DialogResult = answer
+                        box.Close()
+                    Next
+                End Sub
+            timer.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+
+    ''' <summary>
+    ''' Puts a fresh copy of the sample where the programs look for it, beside the running
+    ''' program (Application.ExecutablePath; under the test host, the host's own folder).
+    ''' </summary>
+    Public Sub FreshSampleBesideProgram()
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            open.Close()
+        Next
+        Dim folder As String = Path.GetDirectoryName(Application.ExecutablePath)
+        For Each name As String In {"Northwind.mdb", "northwind.mdb"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Northwind.mdb"), Path.Combine(folder, name), True)
+        Next
+    End Sub
+End Module

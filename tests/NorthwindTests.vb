@@ -1,0 +1,163 @@
+Imports Northwind_mdb
+
+''' <summary>The Northwind sample program's jobs, on a fresh copy of the sample beside the program.</summary>
+Public Class NorthwindTests
+    Implements IDisposable
+
+    Private ReadOnly mdi As New MDIForm()
+
+    Public Sub New()
+        FreshSampleBesideProgram()
+        mdi.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FreshSampleBesideProgram()
+        mdi.Dispose()
+    End Sub
+
+    Private Function Rows(ByVal sql As String) As DataRowCollection
+        Return New DataLib().GetDataTable(sql).Rows
+    End Function
+
+    Private Function Texts(ByVal item As ListViewItem) As String()
+        Return item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub MenuOpensListInsideMDIFormAndRefreshReloads()
+        mdi.myCustomers.PerformClick()
+        Dim list As CustomersList = Assert.IsType(Of CustomersList)(mdi.MdiChildren.Single())
+        Assert.Equal(4, list.lvwCustomers.Items.Count)
+        Assert.Equal(11, list.lvwCustomers.Columns.Count)
+        Assert.Equal({"ALFKI", "Alfreds Futterkiste", "Maria Anders", "Sales Representative", "Obere Str. 57", "Berlin", "", "12209", "Germany", "030-0074321", "030-0076545"}, Texts(list.lvwCustomers.Items(0)))
+        Assert.Equal("4 record(s)", list.lblTotal.Text)
+        Call New DataLib().ExecuteSQL("DELETE FROM Customers WHERE CustomerID = 'TOMSP'")
+        list.cmdRefresh.PerformClick()
+        Assert.Equal("3 record(s)", list.lblTotal.Text)
+        Assert.Equal(3, list.lvwCustomers.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DetailShowsTheSelectedRecord()
+        mdi.myOrders.PerformClick()
+        Dim list As OrdersList = mdi.MdiChildren.OfType(Of OrdersList).Single()
+        Assert.Equal({"Please select a record to view!"}, Answering(DialogResult.OK, Sub() list.cmdDetail.PerformClick()))
+        list.lvwOrders.Items(0).Selected = True
+        list.cmdDetail.PerformClick()
+        Dim detail As Orders = mdi.MdiChildren.OfType(Of Orders).Single()
+        Assert.Equal("10248", detail.txtOrderID.Text)
+        Assert.Equal("VINET", detail.txtCustomerID.Text)
+        Assert.Equal(#7/4/1996#, CDate(detail.txtOrderDate.Text))
+        Assert.Equal(32.38, CDbl(detail.txtFreight.Text))
+    End Sub
+
+    <Fact>
+    Public Sub EditAndSaveKeepsMoneyAndYesNo()
+        mdi.myProducts.PerformClick()
+        Dim list As ProductsList = mdi.MdiChildren.OfType(Of ProductsList).Single()
+        list.lvwProducts.Items(0).Selected = True
+        list.cmdDetail.PerformClick()
+        Dim detail As Products = mdi.MdiChildren.OfType(Of Products).Single()
+        detail.txtProductName.Text = "Chai Tea"
+        detail.chkDiscontinued.Checked = True
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        list.cmdRefresh.PerformClick()
+        Assert.Equal({"1", "Chai Tea", "1", "1", "10 boxes x 20 bags", "18", "39", "0", "10", "True"}, Texts(list.lvwProducts.Items(0)))
+        Dim row As DataRow = Rows("SELECT * FROM Products WHERE ProductID = 1")(0)
+        Assert.Equal(18D, row("UnitPrice"))
+        Assert.Equal(True, row("Discontinued"))
+    End Sub
+
+    <Fact>
+    Public Sub EditAndSaveKeepsDatesAndAnEmptyDate()
+        Dim detail As New Orders()
+        detail.KeyValue = 10250
+        detail.Show()
+        detail.txtShipCity.Text = "Hamburg"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        Dim row As DataRow = Rows("SELECT * FROM Orders WHERE OrderID = 10250")(0)
+        Assert.Equal("Hamburg", row("ShipCity"))
+        Assert.Equal(#7/8/1996#, row("OrderDate"))
+        Assert.Equal(DBNull.Value, row("ShippedDate"))
+        Assert.Equal(65.83D, row("Freight"))
+    End Sub
+
+    <Fact>
+    Public Sub NewRecordIsStoredWithTheKeyTypedIn()
+        mdi.myCustomers.PerformClick()
+        Dim list As CustomersList = mdi.MdiChildren.OfType(Of CustomersList).Single()
+        list.cmdNew.PerformClick()
+        Dim detail As Customers = Application.OpenForms.OfType(Of Customers).Single()
+        Assert.Equal("", detail.txtCustomerID.Text)
+        detail.txtCustomerID.Text = "QUICK"
+        detail.txtCompanyName.Text = "QUICK-Stop"
+        detail.txtCity.Text = "Cunewalde"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        list.cmdRefresh.PerformClick()
+        Assert.Equal("5 record(s)", list.lblTotal.Text)
+        Assert.Equal("QUICK-Stop", Rows("SELECT CompanyName FROM Customers WHERE CustomerID = 'QUICK'")(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub NewRecordGetsTheNextAutoNumber()
+        Dim detail As New Employees()
+        detail.Show()
+        detail.txtLastName.Text = "Peacock"
+        detail.txtFirstName.Text = "Margaret"
+        detail.txtBirthDate.Text = "9/19/1958"
+        detail.txtHireDate.Text = "5/3/1993"
+        detail.txtReportsTo.Text = "2"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        Dim row As DataRow = Rows("SELECT * FROM Employees WHERE EmployeeID = 4")(0)
+        Assert.Equal("Peacock", row("LastName"))
+        Assert.Equal(#9/19/1958#, row("BirthDate"))
+        Assert.Equal(2, row("ReportsTo"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFromListAfterConfirmation()
+        mdi.myCustomers.PerformClick()
+        Dim list As CustomersList = mdi.MdiChildren.OfType(Of CustomersList).Single()
+        Assert.Equal({"Delete selected record (s) are you sure?", "Please select a record to delete!"}, Answering(DialogResult.Yes, Sub() list.cmdDelete.PerformClick()))
+        list.lvwCustomers.Items(0).Selected = True
+        Assert.Equal({"Delete selected record (s) are you sure?"}, Answering(DialogResult.No, Sub() list.cmdDelete.PerformClick()))
+        Assert.Equal(4, list.lvwCustomers.Items.Count)
+        Assert.Equal({"Delete selected record (s) are you sure?"}, Answering(DialogResult.Yes, Sub() list.cmdDelete.PerformClick()))
+        Assert.Equal(3, list.lvwCustomers.Items.Count)
+        Assert.Empty(Rows("SELECT * FROM Customers WHERE CustomerID = 'ALFKI'"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFromDetailForm()
+        mdi.myOrder_Details.PerformClick()
+        Dim list As Order_DetailsList = mdi.MdiChildren.OfType(Of Order_DetailsList).Single()
+        list.lvwOrder_Details.Items(2).Selected = True
+        list.cmdDetail.PerformClick()
+        Dim detail As Order_Details = mdi.MdiChildren.OfType(Of Order_Details).Single()
+        Assert.Equal({"Delete record [10249] are you sure?"}, Answering(DialogResult.Yes, Sub() detail.cmdDelete.PerformClick()))
+        Assert.True(detail.IsDisposed)
+        Assert.Empty(Rows("SELECT * FROM [Order Details] WHERE OrderID = 10249"))
+        Assert.Equal(4, Rows("SELECT * FROM [Order Details]").Count)
+    End Sub
+
+    <Fact>
+    Public Sub DetailButtonsListCloseAndExitAsks()
+        mdi.myShippers.PerformClick()
+        Dim list As ShippersList = mdi.MdiChildren.OfType(Of ShippersList).Single()
+        list.lvwShippers.Items(0).Selected = True
+        list.cmdDetail.PerformClick()
+        Dim detail As Shippers = mdi.MdiChildren.OfType(Of Shippers).Single()
+        detail.cmdNew.PerformClick()
+        Assert.Equal("", Application.OpenForms.OfType(Of Shippers).Last().txtCompanyName.Text)
+        detail.cmdAll.PerformClick()
+        Assert.Equal(3, Application.OpenForms.OfType(Of ShippersList).Last().lvwShippers.Items.Count)
+        detail.cmdClose.PerformClick()
+        Assert.True(detail.IsDisposed)
+        list.cmdClose.PerformClick()
+        Assert.True(list.IsDisposed)
+        Dim asked As List(Of String) = Answering(DialogResult.No, Sub() mdi.cmdExit.PerformClick())
+        Assert.StartsWith("Quit application [", asked.Single())
+        Assert.True(mdi.Visible)
+    End Sub
+End Class
