@@ -6,14 +6,21 @@ Imports System.Reflection
 ''' <summary>Test helpers for what the programs do outside their own windows.</summary>
 Public Module Dialogs
 
-    ''' <summary>Runs action; each message box it shows is answered and its text kept.</summary>
-    Public Function Answering(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
+    ''' <summary>
+    ''' Runs action; each message box or dialog it shows is answered and the message box's text
+    ''' kept. A dialog other than a message box is first handed to onDialog.
+    ''' </summary>
+    Public Function Answering(ByVal answer As DialogResult, ByVal action As Action, Optional ByVal onDialog As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Using timer As New Timer() With {.Interval = 50}
             AddHandler timer.Tick,
                 Sub()
-                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                        texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+                        If box.GetType().Name = "MessageBoxForm" Then
+                            texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                        Else
+                            If onDialog IsNot Nothing Then onDialog(box)
+                        End If
                         box.DialogResult = answer
                         box.Close()
                     Next
@@ -25,8 +32,9 @@ Public Module Dialogs
     End Function
 
     ''' <summary>
-    ''' Puts a fresh copy of the sample where the programs look for it, beside the running
-    ''' program (Application.ExecutablePath; under the test host, the host's own folder).
+    ''' Closes the open windows and puts a fresh copy of the sample where the programs look for
+    ''' it, beside the running program (Application.ExecutablePath; under the test host, the
+    ''' host's own folder).
     ''' </summary>
     Public Sub FreshSampleBesideProgram()
         For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()

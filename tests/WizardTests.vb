@@ -1,0 +1,280 @@
+Imports System.IO
+Imports CodeGen.Net
+
+''' <summary>The wizard's jobs, through frmCodeGen and CodeGen, on the sample beside the program.</summary>
+Public Class WizardTests
+    Implements IDisposable
+
+    Private ReadOnly programFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
+    Private ReadOnly output As String = Path.Combine(Path.GetTempPath(), "codegen-" & Guid.NewGuid().ToString("N"))
+    Private wizard As frmCodeGen
+
+    Public Sub New()
+        FreshSampleBesideProgram()
+        Directory.CreateDirectory(output)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FreshSampleBesideProgram()
+    End Sub
+
+    Private Function Start(ByVal dbType As Integer) As frmCodeGen
+        wizard = New frmCodeGen()
+        wizard.Show()
+        wizard.cboDBType.SelectedIndex = dbType
+        wizard.chkIntegratedA.Checked = False
+        Return wizard
+    End Function
+
+    Private Function Tables() As String()
+        Return wizard.cboTables.Items.Cast(Of Object)().Select(Function(t) CStr(t)).ToArray()
+    End Function
+
+    Private ReadOnly sampleTables As String() = {"Categories", "Customers", "Employees", "Order Details", "Orders", "Products", "Shippers", "Suppliers"}
+
+    ''' <summary>Raises a control's event as a user's click or focus change would.</summary>
+    Private Sub Raise(ByVal control As Control, ByVal onEvent As String)
+        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    Private Function Click(ByVal button As Button, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
+        Return Answering(answer, Sub() button.PerformClick())
+    End Function
+
+    ''' <summary>From a connected wizard: all tables, the given target and all components, to step 5.</summary>
+    Private Sub ChooseAllUpToOutput(ByVal web As Boolean)
+        wizard.cmdSelectAllTables.PerformClick()
+        Assert.Empty(Click(wizard.cmdNext))
+        wizard.cmdCodeTarget.Checked = Not web
+        wizard.cmdCodeTargetASP.Checked = web
+        wizard.chkmaster.Checked = True
+        wizard.chkDetail.Checked = True
+        wizard.chkBL.Checked = True
+        wizard.chkDAL.Checked = True
+        wizard.optCommonBas.Checked = True
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.Empty(Click(wizard.cmdNext))
+        wizard.txtPath.Text = output
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.Equal(5, wizard.iIndex)
+    End Sub
+
+    <Fact>
+    Public Sub StartRestoresTheLastRunsSettings()
+        wizard = New frmCodeGen()
+        SaveSetting(wizard.ProductName, "settings", "output_path", output)
+        SaveSetting(wizard.ProductName, "settings", "dbtype", "1")
+        SaveSetting(wizard.ProductName, "settings", "server_name", "localhost")
+        SaveSetting(wizard.ProductName, "settings", "uid", "sa")
+        SaveSetting(wizard.ProductName, "settings", "db_filename", "/data/northwind.mdb")
+        SaveSetting(wizard.ProductName, "settings", "ais", "True")
+        wizard.Show()
+        Assert.Equal("MS SQL Server", wizard.cboDBType.Text)
+        Assert.Equal({output, "localhost", "sa", "/data/northwind.mdb"}, {wizard.txtPath.Text, wizard.txtServerName.Text, wizard.txtUID.Text, wizard.txtDBFilename.Text})
+        Assert.True(wizard.chkIntegratedA.Checked)
+        Assert.True(wizard.grpSQL.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub LoadSampleConnectsAndListsTables()
+        Start(0)
+        Assert.Single(Click(wizard.cmdLoadSample))
+        Assert.Equal(Path.Combine(programFolder, "northwind.mdb"), wizard.txtDBFilename.Text)
+        Assert.Equal(sampleTables, Tables())
+        Assert.Equal(1, wizard.iIndex)
+        Assert.True(wizard.grpStep2.Visible)
+        Assert.Equal("northwind_mdb", wizard.txtProj.Text)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseOpensInProgramFolderAndConnects()
+        Start(0)
+        Dim initial As String = Nothing
+        Answering(DialogResult.OK, Sub() wizard.cmdBrowserDB.PerformClick(),
+                  Sub(dialog)
+                      initial = wizard.OpenFileDialog1.InitialDirectory
+                      wizard.OpenFileDialog1.FileName = Path.Combine(programFolder, "northwind.mdb")
+                  End Sub)
+        Assert.Equal(programFolder, initial)
+        Assert.Equal(sampleTables, Tables())
+        Assert.Equal(1, wizard.iIndex)
+    End Sub
+
+    <Fact>
+    Public Sub TypedAccessFileConnectsOrGivesTheCodesMessage()
+        Start(0)
+        For Each bad In {({"", "The MS Access Database filename is required!"}),
+                         ({Path.Combine(programFolder, "missing.mdb"), "The MS Access Database does not exist!"}),
+                         ({Path.Combine(output, "sales.mdb"), "This demo system is limited to the 'pubs' and 'northwind' database(s)."})}
+            File.Copy(Path.Combine(programFolder, "northwind.mdb"), Path.Combine(output, "sales.mdb"), True)
+            wizard.txtDBFilename.Text = bad(0)
+            Assert.Equal(bad(1), Click(wizard.cmdConnectA).Last())
+            Assert.Equal(0, wizard.iIndex)
+            Assert.Empty(Tables())
+        Next
+        wizard.txtDBFilename.Text = Path.Combine(programFolder, "northwind.mdb")
+        Assert.Empty(Click(wizard.cmdConnectA))
+        Assert.Equal(sampleTables, Tables())
+    End Sub
+
+    <Fact>
+    Public Sub SqlServerListsCatalogsThenTables()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "localhost", "Northwind.mdf"), Path.Combine(output, "sales.mdf"))
+        Start(1)
+        wizard.txtServerName.Text = ""
+        wizard.txtUID.Text = "sa"
+        Assert.Equal("The SQL Server name or address is required!", Click(wizard.cmdConnect).Last())
+        wizard.txtServerName.Text = output
+        wizard.txtUID.Text = ""
+        Assert.Equal({"A SQL Server Login ID address is required!"}, Click(wizard.cmdConnect))
+        wizard.txtUID.Text = "sa"
+        wizard.txtPassword.Text = "secret"
+        Assert.Empty(Click(wizard.cmdConnect))
+        Assert.Equal({"sales"}, wizard.cboCatalog.Items.Cast(Of Object)().Select(Function(c) CStr(c)))
+        wizard.cboCatalog.SelectedIndex = 0
+        Assert.Equal({"This demo system is limited to the 'pubs' and 'northwind' database(s)."}, Click(wizard.cmdNext))
+        Assert.Empty(Tables())
+
+        wizard.txtServerName.Text = "localhost"
+        Assert.Empty(Click(wizard.cmdConnect))
+        wizard.cboCatalog.SelectedItem = "Northwind"
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.Equal(sampleTables, Tables())
+        Assert.Equal("Northwind", wizard.txtProj.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TablesSelectAllUnselectAllAndNoneSelected()
+        Start(0)
+        Click(wizard.cmdLoadSample)
+        wizard.cmdSelectAllTables.PerformClick()
+        Assert.Equal(8, wizard.cboTables.CheckedItems.Count)
+        wizard.cmdDeSelectAllTables.PerformClick()
+        Assert.Equal(0, wizard.cboTables.CheckedItems.Count)
+        Assert.Equal({"No tables were selected!"}, Click(wizard.cmdNext))
+        Assert.Equal(1, wizard.iIndex)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsNeedTargetComponentsAndFullProject()
+        Start(0)
+        Click(wizard.cmdLoadSample)
+        wizard.cboTables.SetItemChecked(4, True)
+        Click(wizard.cmdNext)
+        Assert.Equal({"No code target was specified!"}, Click(wizard.cmdNext))
+        wizard.cmdCodeTarget.Checked = True
+        For Each component As CheckBox In {wizard.chkmaster, wizard.chkDetail, wizard.chkBL, wizard.chkDAL}
+            component.Checked = False
+        Next
+        Assert.Equal({"No code components were selected!"}, Click(wizard.cmdNext))
+        wizard.chkBL.Checked = True
+        wizard.optFull.Checked = False
+        Assert.Equal({"The Project or Stand-alone option was not specified!"}, Click(wizard.cmdNext))
+        Assert.Equal(2, wizard.iIndex)
+        wizard.optFull.Checked = True
+        wizard.cmdCodeTargetASP.Checked = True
+        Assert.False(wizard.optFull.Enabled)
+        Assert.True(wizard.grpASPNET.Enabled)
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.Equal(3, wizard.iIndex)
+        Assert.Equal("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=[#ACCESS_DB_DIR#]northwind.mdb;user id=;password=;", wizard.txtConnectionString.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectNameAndOutputFolder()
+        Start(0)
+        Click(wizard.cmdLoadSample)
+        wizard.cmdSelectAllTables.PerformClick()
+        Click(wizard.cmdNext)
+        wizard.cmdCodeTarget.Checked = True
+        wizard.chkBL.Checked = True
+        Click(wizard.cmdNext)
+        wizard.txtProj.Focus()
+        wizard.txtProj.Text = ""
+        Assert.Equal({"The project name was not specified!"}, Click(wizard.cmdNext))
+        wizard.txtProj.Text = "My Shop.v2,a/b"
+        Raise(wizard.txtProj, "OnLeave")
+        Assert.Equal("My_Shop_v2_a_b", wizard.txtProj.Text)
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.True(wizard.cmdBrowse.Visible)
+        Answering(DialogResult.Cancel, Sub() wizard.cmdBrowse.PerformClick(), Sub(dialog) wizard.FolderBrowserDialog1.SelectedPath = output)
+        Assert.Equal(output, wizard.txtPath.Text)
+        wizard.txtPath.Text = ""
+        Assert.Equal({"The path was not specified or does not exist!"}, Click(wizard.cmdNext))
+        Assert.Equal({"The path was not specified or does not exist!"}, Click(wizard.cmdFinish))
+        wizard.txtPath.Text = Path.Combine(output, "missing")
+        Assert.Equal({"The specified path does not exist!"}, Click(wizard.cmdFinish))
+    End Sub
+
+    <Fact>
+    Public Sub GenerateWindowsFormsProjectFromAccess()
+        Start(0)
+        Click(wizard.cmdLoadSample)
+        ChooseAllUpToOutput(web:=False)
+        Dim said As List(Of String) = Click(wizard.cmdFinish, DialogResult.Yes)
+        Assert.StartsWith("Code will be generated in the folder", said(0))
+        Assert.StartsWith("Code generation was successful! Please compile the project", said(1))
+        Dim expected As New List(Of String) From {"AssemblyInfo.vb", "basCommonFunctions.vb", "DataLib.vb", "app.config"}
+        For Each table As String In sampleTables
+            Dim t As String = table.Replace(" ", "_")
+            expected.AddRange({"cls" & t & ".vb", t & "List.resx", t & "List.vb", t & ".resx", t & ".vb"})
+        Next
+        expected.AddRange({"MDIForm.vb", "MDIForm.resx", "northwind_mdb.vbproj"})
+        Assert.Equal(expected, wizard.lstResults.Items.Cast(Of Object)().Select(Function(f) Path.GetFileName(CStr(f).Replace("\", "/"))))
+        Assert.Equal("Code generation complete for Project [northwind_mdb] created 47 files/objects!", wizard.txtStatus.Text)
+        Dim orders As String = File.ReadAllText(Path.Combine(output, "clsOrders.vb"))
+        Assert.Contains("ShipCountry", orders)
+        Assert.Contains("OrderID", orders)
+        Assert.Contains("CustomerID", File.ReadAllText(Path.Combine(output, "CustomersList.vb")))
+        Assert.Equal(output, GetSetting(wizard.ProductName, "settings", "output_path", ""))
+        Assert.Equal(Path.Combine(programFolder, "northwind.mdb"), GetSetting(wizard.ProductName, "settings", "db_filename", ""))
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GenerateAspNetPagesFromSqlServer(ByVal codeBehind As Boolean)
+        Start(1)
+        wizard.txtServerName.Text = "localhost"
+        wizard.txtUID.Text = "sa"
+        wizard.txtPassword.Text = "secret"
+        Click(wizard.cmdConnect)
+        wizard.cboCatalog.SelectedItem = "Northwind"
+        Click(wizard.cmdNext)
+        wizard.chkWebSeparate.Checked = codeBehind
+        ChooseAllUpToOutput(web:=True)
+        Dim said As List(Of String) = Click(wizard.cmdGenerate, DialogResult.Yes)
+        Assert.StartsWith("Code generation was successful! Please copy code output ASP.NET files", said(1))
+        Dim files As String() = Directory.GetFiles(output).Select(Function(f) Path.GetFileName(f)).ToArray()
+        For Each name As String In {"Web.config", "system_msg.aspx", "codegen_style.css", "default.aspx", "Order_Details.aspx", "Order_Details_list.aspx", "Shippers.aspx"}
+            Assert.Contains(name, files)
+        Next
+        Assert.Equal(codeBehind, files.Contains("Shippers_list.aspx.vb"))
+        Assert.Contains("CompanyName", File.ReadAllText(Path.Combine(output, "Shippers_list.aspx")) & If(codeBehind, File.ReadAllText(Path.Combine(output, "Shippers_list.aspx.vb")), ""))
+    End Sub
+
+    <Fact>
+    Public Sub NavigationBackNextPicturesAndQuit()
+        Start(1)
+        Assert.Equal({"Please select the database first!"}, Answering(DialogResult.OK, Sub() Raise(wizard.picTables, "OnClick")))
+        wizard.txtServerName.Text = "localhost"
+        wizard.txtUID.Text = "sa"
+        wizard.txtPassword.Text = "secret"
+        Click(wizard.cmdConnect)
+        wizard.cboCatalog.SelectedItem = "Northwind"
+        Click(wizard.cmdNext)
+        wizard.cboTables.SetItemChecked(0, True)
+        Click(wizard.cmdNext)
+        Assert.True(wizard.grpStep3.Visible)
+        wizard.cmdBack.PerformClick()
+        Assert.True(wizard.grpStep2.Visible)
+        wizard.cmdBack.PerformClick()
+        Assert.Equal(0, wizard.iIndex)
+        Assert.False(wizard.cmdBack.Enabled)
+        Answering(DialogResult.OK, Sub() Raise(wizard.picOptions, "OnClick"))
+        Assert.Equal(2, wizard.iIndex)
+        Dim asked As List(Of String) = Click(wizard.cmdCancel, DialogResult.No)
+        Assert.StartsWith("Quit ", asked.Single())
+        Assert.True(wizard.Visible)
+    End Sub
+End Class
