@@ -59,6 +59,16 @@ Public Class WizardTests
         Assert.Equal(5, wizard.iIndex)
     End Sub
 
+    ''' <summary>From step 0 with SQL Server chosen: the sample catalog on the localhost stand-in, to step 1.</summary>
+    Private Sub ConnectToSqlSample()
+        wizard.txtServerName.Text = "localhost"
+        wizard.txtUID.Text = "sa"
+        wizard.txtPassword.Text = "secret"
+        Click(wizard.cmdConnect)
+        wizard.cboCatalog.SelectedItem = "Northwind"
+        Click(wizard.cmdNext)
+    End Sub
+
     <Fact>
     Public Sub StartRestoresTheLastRunsSettings()
         wizard = New frmCodeGen()
@@ -235,12 +245,7 @@ Public Class WizardTests
     <InlineData(False)>
     Public Sub GenerateAspNetPagesFromSqlServer(ByVal codeBehind As Boolean)
         Start(1)
-        wizard.txtServerName.Text = "localhost"
-        wizard.txtUID.Text = "sa"
-        wizard.txtPassword.Text = "secret"
-        Click(wizard.cmdConnect)
-        wizard.cboCatalog.SelectedItem = "Northwind"
-        Click(wizard.cmdNext)
+        ConnectToSqlSample()
         wizard.chkWebSeparate.Checked = codeBehind
         ChooseAllUpToOutput(web:=True)
         Dim said As List(Of String) = Click(wizard.cmdGenerate, DialogResult.Yes)
@@ -257,12 +262,7 @@ Public Class WizardTests
     Public Sub NavigationBackNextPicturesAndQuit()
         Start(1)
         Assert.Equal({"Please select the database first!"}, Answering(DialogResult.OK, Sub() Raise(wizard.picTables, "OnClick")))
-        wizard.txtServerName.Text = "localhost"
-        wizard.txtUID.Text = "sa"
-        wizard.txtPassword.Text = "secret"
-        Click(wizard.cmdConnect)
-        wizard.cboCatalog.SelectedItem = "Northwind"
-        Click(wizard.cmdNext)
+        ConnectToSqlSample()
         wizard.cboTables.SetItemChecked(0, True)
         Click(wizard.cmdNext)
         Assert.True(wizard.grpStep3.Visible)
