@@ -15,22 +15,20 @@ Namespace Global.System.Data.SqlClient
         End Sub
 
         Private Function ServerFolder() As String
-            Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, LocalPath(Setting("server")))
-            If Setting("server") = "" OrElse Not Directory.Exists(folder) Then
-                Throw New DirectoryNotFoundException("SQL Server '" & Setting("server") & "' does not exist (no folder " & folder & ").")
+            Dim server As String = Setting("server")
+            Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, LocalPath(server))
+            If server = "" OrElse Not Directory.Exists(folder) Then
+                Throw New DirectoryNotFoundException("SQL Server '" & server & "' does not exist (no folder " & folder & ").")
             End If
             Return folder
         End Function
 
-        ''' <summary>The catalog's file; without a catalog, an empty database in memory.</summary>
+        ''' <summary>The catalog's file, which Open requires; without a catalog, an empty database in memory.</summary>
         Protected Overrides Function DatabaseFile() As String
             Dim folder As String = ServerFolder()
-            If Setting("initial catalog") = "" Then Return Nothing
-            Dim file As String = Path.Combine(folder, Setting("initial catalog") & ".mdf")
-            If Not IO.File.Exists(file) Then
-                Throw New FileNotFoundException("Cannot open database """ & Setting("initial catalog") & """ requested by the login: no file " & file & ".", file)
-            End If
-            Return file
+            Dim catalog As String = Setting("initial catalog")
+            If catalog = "" Then Return Nothing
+            Return Path.Combine(folder, catalog & ".mdf")
         End Function
 
         ''' <summary>SQL Server's own table of objects, with type 'u' for the user tables.</summary>
