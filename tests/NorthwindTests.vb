@@ -12,7 +12,6 @@ Public Class NorthwindTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        FreshSampleBesideProgram()
         mdi.Dispose()
     End Sub
 

@@ -3,7 +3,6 @@ Imports CodeGen.Net
 
 ''' <summary>The wizard's jobs, through frmCodeGen and CodeGen, on the sample beside the program.</summary>
 Public Class WizardTests
-    Implements IDisposable
 
     Private ReadOnly programFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
     Private ReadOnly output As String = Path.Combine(Path.GetTempPath(), "codegen-" & Guid.NewGuid().ToString("N"))
@@ -12,10 +11,6 @@ Public Class WizardTests
     Public Sub New()
         FreshSampleBesideProgram()
         Directory.CreateDirectory(output)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        FreshSampleBesideProgram()
     End Sub
 
     Private Function Start(ByVal dbType As Integer) As frmCodeGen
