@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports CodeGen.Net
 
 ''' <summary>The wizard's jobs, through frmCodeGen and CodeGen, on the sample beside the program.</summary>
@@ -233,6 +234,26 @@ Public Class WizardTests
         Assert.Contains("CustomerID", File.ReadAllText(Path.Combine(output, "CustomersList.vb")))
         Assert.Equal(output, GetSetting(wizard.ProductName, "settings", "output_path", ""))
         Assert.Equal(Path.Combine(programFolder, "northwind.mdb"), GetSetting(wizard.ProductName, "settings", "db_filename", ""))
+    End Sub
+
+    <Fact>
+    Public Sub GeneratedInsertsDeletesAndEntitiesFitTheTables()
+        Start(0)
+        Click(wizard.cmdLoadSample)
+        ChooseAllUpToOutput(web:=False)
+        Click(wizard.cmdFinish, DialogResult.Yes)
+        For Each table As String In sampleTables
+            Dim cls As String = File.ReadAllText(Path.Combine(output, "cls" & table.Replace(" ", "_") & ".vb"))
+            Dim insert As String = Regex.Match(cls, "Sub InsertRecord\(\)(.*?)End Sub", RegexOptions.Singleline).Groups(1).Value
+            Dim parts As String() = insert.Split({"SQL = SQL & "" SELECT """}, StringSplitOptions.None)
+            Dim columns As Integer = Regex.Matches(parts(0), "SQL = SQL & ").Count
+            Dim values As Integer = Regex.Matches(parts(1), "SQL = SQL & ").Count
+            Assert.True(columns > 0 AndAlso columns = values, table & ": " & columns & " columns, " & values & " values")
+        Next
+        Assert.Contains("FixSQL(m_CompanyName)", File.ReadAllText(Path.Combine(output, "clsCustomers.vb")))
+        Assert.DoesNotContain("m_CategoryID", Regex.Match(File.ReadAllText(Path.Combine(output, "clsCategories.vb")), "Sub InsertRecord\(\).*?End Sub", RegexOptions.Singleline).Value)
+        Assert.Contains("If LCase(strKeyType) = ""string""", File.ReadAllText(Path.Combine(output, "basCommonFunctions.vb")))
+        Assert.Contains("strEntity As String = ""[Order Details]""", File.ReadAllText(Path.Combine(output, "Order_DetailsList.vb")))
     End Sub
 
     <Theory>

@@ -25,7 +25,7 @@ Partial Public Class CodeGen
 			' names.
 			strTPurrs += vbCrLf + "    Public strKeyName As String = """ + colPrimaryKey.ColumnName + """"
 			strTPurrs += vbCrLf + "    Public strKeyType As String = """ + colPrimaryKey.DataType.Name + """"
-			strTPurrs += vbCrLf + "    Public strEntity As String = """ + Replace(strTName, " ", "_") + """"
+			strTPurrs += vbCrLf + "    Public strEntity As String = ""[" + strTName + "]"""
 
 			strTPurrs = strTPurrs & vbCrLf & GetMembers(myTable, strTName, False)
 			strTPurrs = strTPurrs & vbCrLf & vbCrLf & GetSecurity_Functions()

@@ -218,7 +218,7 @@ Partial Public Class CodeGen
             ' strKeyType "Int32".
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "    Public strKeyName As String = """ & colPrimaryKey.ColumnName & """"
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "    Public strKeyType As String = """ & colPrimaryKey.DataType.Name & """"
-            GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "    Public strEntity As String = """ & Replace(strTName, " ", "_") & """"
+            GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "    Public strEntity As String = ""[" & strTName & "]"""
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & ""
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "    Public Property KeyName() As String"
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "        Get"

@@ -30,7 +30,7 @@ Partial Public Class CodeGen
             mystring += vbCrLf + "    Private strKeyValue As String"
             mystring += vbCrLf + "    Public strKeyName As String = """ & colPrimaryKey.ColumnName & """"
             mystring += vbCrLf + "    Public strKeyType As String = """ & colPrimaryKey.DataType.Name & """"
-            mystring += vbCrLf + "    Public strEntity As String = """ & Replace(strTName, " ", "_") & """"
+            mystring += vbCrLf + "    Public strEntity As String = ""[" & strTName & "]"""
             mystring += vbCrLf + "#Region "" CodeGen.NET RAD Tool generated code """
             mystring += vbCrLf + "    Public Sub New()"
             mystring += vbCrLf + "        MyBase.New()"

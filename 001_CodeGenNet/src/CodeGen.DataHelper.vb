@@ -411,7 +411,7 @@ Partial Public Class CodeGen
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "        Try"
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "            Dim strSQL As String"
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "            Dim myDB As New DataLib()"
-        GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "            If strKeyType = ""string"" or strKeyType = ""char"" or strKeyType = ""datetime"" then "
+        GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "            If LCase(strKeyType) = ""string"" or LCase(strKeyType) = ""char"" or LCase(strKeyType) = ""datetime"" then "
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "              strSQL = ""DELETE FROM "" & strEntity & "" WHERE "" & strKeyName & "" = '"" & strKeyValue & ""' "" "
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "            else"
         GetWin_CommonBas_Code = GetWin_CommonBas_Code & vbCrLf & "              strSQL = ""DELETE FROM "" & strEntity & "" WHERE "" & strKeyName & "" = "" & strKeyValue & "" "" "

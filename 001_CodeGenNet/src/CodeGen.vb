@@ -221,30 +221,16 @@ Public Partial Class CodeGen
                     If myColumn.DataType.Name = "Boolean" Or myColumn.DataType.Name = "Bit" Then
                         strText = strText & vbCrLf & "            SQL = SQL & """" & cint(m_" & _
                                 Replace(myColumn.ColumnName, " ", "_") & ") & "","""
+                    ElseIf myColumn.ColumnName = "lastupdated" Then
+                        strText = strText & vbCrLf & "        SQL = SQL & """ & varNow & ","""
+                    ElseIf myColumn.ColumnName = "creationdate" Then
+                        strText = strText & vbCrLf & "        SQL = SQL & """ & varNow & ","""
+                    ElseIf myColumn.ColumnName = "password" Then
+                        strText = strText & vbCrLf & "        SQL = SQL & ""'"" & QuareRixEncrypt(FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ")) & ""',"""
                     Else
-                        ' Replace any single quotes with double single quotes
-                        If myColumn.DataType.Name = "String" Or myColumn.DataType.Name = "Text" Or _
-                                myColumn.DataType.Name = "Memo" Or myColumn.DataType.Name = "HyperLink" Or _
-                                myColumn.DataType.Name = "Guid" Or _
-                                myColumn.DataType.Name = "Char" Or _
-                                myColumn.DataType.Name = "datetime" Or _
-                                myColumn.DataType.Name = "Date/Time" Or _
-                                myColumn.DataType.Name = "Date" Or _
-                                myColumn.DataType.Name = "Time" Or _
-                                myColumn.DataType.Name = "Datetime" Then
-                            If myColumn.ColumnName = "lastupdated" Then
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & varNow & ","""
-                            ElseIf myColumn.ColumnName = "creationdate" Then
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & varNow & ","""
-                            End If
-                        ElseIf myColumn.ColumnName = "password" Then
-                            strText = strText & vbCrLf & "        SQL = SQL & ""'"" & QuareRixEncrypt(FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ")) & ""',"""
-                        Else
-                            strText = strText & vbCrLf & "            SQL = SQL & ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""',"""
-                        End If
+                        ' Text, dates and numbers alike, with any single quotes doubled
+                        strText = strText & vbCrLf & "            SQL = SQL & ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""',"""
                     End If
-                Else
-                    strText = strText & vbCrLf & "            SQL = SQL & """" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & "","""
                 End If
             Next
             ' close out the sql string
