@@ -1,6 +1,11 @@
 Imports System.IO
 
 Public Class DataLibTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveCopies()
+    End Sub
 
     <Theory>
     <InlineData("Microsoft Access")>

@@ -4,14 +4,32 @@ Imports CodeGen.Net
 
 ''' <summary>The wizard's jobs, through frmCodeGen and CodeGen, on the sample beside the program.</summary>
 Public Class WizardTests
+    Implements IDisposable
 
     Private ReadOnly programFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
     Private ReadOnly output As String = Path.Combine(Path.GetTempPath(), "codegen-" & Guid.NewGuid().ToString("N"))
     Private wizard As frmCodeGen
 
+    ''' <summary>The name the wizard keeps its settings under: under Mono, Application.ProductName is the calling assembly's name.</summary>
+    Private ReadOnly programName As String = GetType(frmCodeGen).Assembly.GetName().Name
+    Private ReadOnly programKey As String = "Software\VB and VBA Program Settings\" & programName
+    Private ReadOnly programHadSettings As Boolean = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(programKey) IsNot Nothing
+    Private ReadOnly usersSettings As String(,)
+
     Public Sub New()
         FreshSampleBesideProgram()
         Directory.CreateDirectory(output)
+        usersSettings = GetAllSettings(programName, "settings")
+    End Sub
+
+    ''' <summary>Puts back the user's wizard settings as they were before the test, and removes the test's folder.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If GetAllSettings(programName, "settings") IsNot Nothing Then DeleteSetting(programName, "settings")
+        For i As Integer = 0 To If(usersSettings Is Nothing, -1, usersSettings.GetUpperBound(0))
+            SaveSetting(programName, "settings", usersSettings(i, 0), usersSettings(i, 1))
+        Next
+        If Not programHadSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(programKey, False)
+        Directory.Delete(output, True)
     End Sub
 
     Private Function Start(ByVal dbType As Integer) As frmCodeGen
