@@ -267,9 +267,9 @@ Public Class WizardTests
             Dim columns As Integer = Regex.Matches(parts(0), "SQL = SQL & ").Count
             Dim values As Integer = Regex.Matches(parts(1), "SQL = SQL & ").Count
             Assert.True(columns > 0 AndAlso columns = values, table & ": " & columns & " columns, " & values & " values")
+            If table = "Categories" Then Assert.DoesNotContain("m_CategoryID", insert)
         Next
         Assert.Contains("FixSQL(m_CompanyName)", File.ReadAllText(Path.Combine(output, "clsCustomers.vb")))
-        Assert.DoesNotContain("m_CategoryID", Regex.Match(File.ReadAllText(Path.Combine(output, "clsCategories.vb")), "Sub InsertRecord\(\).*?End Sub", RegexOptions.Singleline).Value)
         Assert.Contains("If LCase(strKeyType) = ""string""", File.ReadAllText(Path.Combine(output, "basCommonFunctions.vb")))
         Assert.Contains("strEntity As String = ""[Order Details]""", File.ReadAllText(Path.Combine(output, "Order_DetailsList.vb")))
     End Sub
