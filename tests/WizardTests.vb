@@ -268,6 +268,11 @@ Public Class WizardTests
             Dim values As Integer = Regex.Matches(parts(1), "SQL = SQL & ").Count
             Assert.True(columns > 0 AndAlso columns = values, table & ": " & columns & " columns, " & values & " values")
             If table = "Categories" Then Assert.DoesNotContain("m_CategoryID", insert)
+            If table = "Orders" Then
+                Dim shippedOrNull As String = "IIf(Len(m_ShippedDate) > 0, ""'"" & FixSQL(m_ShippedDate) & ""'"", ""Null"")"
+                Assert.Contains("SQL = SQL & " & shippedOrNull, insert)
+                Assert.Contains("SQL = SQL & ""ShippedDate = "" & " & shippedOrNull, cls)
+            End If
         Next
         Assert.Contains("FixSQL(m_CompanyName)", File.ReadAllText(Path.Combine(output, "clsCustomers.vb")))
         Assert.Contains("If LCase(strKeyType) = ""string""", File.ReadAllText(Path.Combine(output, "basCommonFunctions.vb")))

@@ -227,8 +227,13 @@ Public Partial Class CodeGen
                         strText = strText & vbCrLf & "        SQL = SQL & """ & varNow & ","""
                     ElseIf myColumn.ColumnName = "password" Then
                         strText = strText & vbCrLf & "        SQL = SQL & ""'"" & QuareRixEncrypt(FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ")) & ""',"""
+                    ElseIf myColumn.DataType.Name = "datetime" Or myColumn.DataType.Name = "Date/Time" Or _
+                            myColumn.DataType.Name = "Date" Or myColumn.DataType.Name = "Time" Then
+                        ' An empty date is written as Null
+                        strText = strText & vbCrLf & "            SQL = SQL & IIf(Len(m_" & Replace(myColumn.ColumnName, " ", "_") & _
+                                ") > 0, ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""'"", ""Null"") & "","""
                     Else
-                        ' Text, dates and numbers alike, with any single quotes doubled
+                        ' Text and numbers alike, with any single quotes doubled
                         strText = strText & vbCrLf & "            SQL = SQL & ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""',"""
                     End If
                 End If
@@ -312,6 +317,13 @@ Public Partial Class CodeGen
                                         " = '"" & QuareRixEncrypt(FixSQL(m_" & _
                                         Replace(myColumn.ColumnName, " ", "_") & _
                                         ")) & ""',"""
+                            ElseIf myColumn.DataType.Name = "datetime" Or myColumn.DataType.Name = "Date/Time" Or _
+                                    myColumn.DataType.Name = "Date" Or myColumn.DataType.Name = "Time" Then
+                                ' An empty date is written as Null
+                                strText = strText & vbCrLf & "        SQL = SQL & """ & myColumn.ColumnName & _
+                                        " = "" & IIf(Len(m_" & Replace(myColumn.ColumnName, " ", "_") & _
+                                        ") > 0, ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & _
+                                        ") & ""'"", ""Null"") & "","""
                             Else
                                 strText = strText & vbCrLf & "        SQL = SQL & """ & myColumn.ColumnName & _
                                         " = '"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & _
