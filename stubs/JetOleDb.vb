@@ -1,6 +1,7 @@
 ' Stand-in, not the real thing: the Jet 4.0 OLE DB provider (System.Data.OleDb), which Mono does
 ' not implement. The .mdb file named by "Data Source=" is a SQLite database file; the other keys of
-' the connection string are accepted as given. Only the members that the project calls are here.
+' the connection string are accepted as given. With Provider=SQLOLEDB the connection reaches the
+' SQL Server stand-in's catalog file instead. Only the members that the project calls are here.
 Imports StandIns
 
 Namespace Global.System.Data.OleDb
@@ -13,6 +14,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Protected Overrides Function DatabaseFile() As String
+            If String.Equals(Setting("Provider"), "SQLOLEDB", StringComparison.OrdinalIgnoreCase) Then Return New SqlClient.SqlConnection(ConnectionString).Database
             Return LocalPath(Setting("Data Source"))
         End Function
 

@@ -96,8 +96,8 @@ Public Class DataLibTests
         Dim db As CodeGenDataLib.DataLib = NewDataLib(dbType)
         Dim ds As New DataSet()
         Assert.True(db.FillDataset("SELECT * FROM [Customers]", ds, "Customers"))
-        Assert.Equal(4, ds.Tables(0).Rows.Count)
-        Assert.Equal("CustomerID", ds.Tables(0).PrimaryKey.Single().ColumnName)
+        Assert.Equal(4, ds.Tables("Customers").Rows.Count)
+        Assert.Equal("CustomerID", ds.Tables("Customers").PrimaryKey.Single().ColumnName)
         Dim adapter As IDbDataAdapter = db.GetSQLAdapter("SELECT * FROM [Suppliers]")
         Dim ds2 As New DataSet()
         adapter.Fill(ds2)
@@ -112,12 +112,16 @@ Public Class DataLibTests
         Dim db As CodeGenDataLib.DataLib = NewDataLib(dbType)
         Dim cmd As IDbCommand = db.GetSQLCommand("DELETE FROM [Order Details] WHERE OrderID = 10248")
         Assert.Equal("DELETE FROM [Order Details] WHERE OrderID = 10248", cmd.CommandText)
+        Assert.Equal(5, db.GetDataTable("SELECT * FROM [Order Details]").Rows.Count)
+        Assert.Equal(2, cmd.ExecuteNonQuery())
         Assert.Equal(3, db.GetDataTable("SELECT * FROM [Order Details]").Rows.Count)
     End Sub
 
-    <Fact>
-    Public Sub GetDatabaseTablesListsTheUserTables()
-        Dim db As CodeGenDataLib.DataLib = NewDataLib("Microsoft Access")
+    <Theory>
+    <InlineData("Microsoft Access")>
+    <InlineData("MS SQL Server")>
+    Public Sub GetDatabaseTablesListsTheUserTables(ByVal dbType As String)
+        Dim db As CodeGenDataLib.DataLib = NewDataLib(dbType)
         db.ExecuteSQL("CREATE VIEW [Current Products] AS SELECT * FROM Products")
         Dim dt As DataTable = db.GetDatabaseTables()
         Assert.Equal({"Categories", "Customers", "Employees", "Order Details", "Orders", "Products", "Shippers", "Suppliers"},

@@ -155,6 +155,8 @@ Public Function FillDataset(ByVal strSQL As String, ByVal callerDataset As DataS
         End If
 
         dba.MissingSchemaAction = MissingSchemaAction.AddWithKey
+        ' The rows go into the table that the caller names.
+        dba.TableMappings.Add("Table", strDatasetName)
 
         ' The adapter opens and closes its own connection from ConnectionString, not the shared
         ' one.
@@ -193,9 +195,6 @@ Public Function GetSQLCommand(ByVal strSQL As String) As IDbCommand
 
         GetSQLCommand = _mainConnection.CreateCommand()
         GetSQLCommand.CommandText = strSQL
-        ' The command has already run once when it is returned, so executing it again repeats its
-        ' effect.
-        GetSQLCommand.ExecuteNonQuery()
 		
 	Catch ex As Exception
 		Throw New Exception("classDataLib::GetSQLCommand --> " & ex.Message, ex)
@@ -224,7 +223,12 @@ Public Function GetDatabaseTables() As DataTable
         Dim conn As OleDbConnection
         Dim dt As DataTable
 
-        conn = New OleDbConnection(Me.ConnectionString)
+        ' SQL Server is reached through its OLE DB provider, which the connection string names.
+        If DBType = DB_ACCESS Then
+            conn = New OleDbConnection(Me.ConnectionString)
+        Else
+            conn = New OleDbConnection("Provider=SQLOLEDB;" & Me.ConnectionString)
+        End If
         conn.Open()
 
         ' The restrictions are catalog, schema, table name and type, and "TABLE" leaves out views
