@@ -96,13 +96,15 @@ Namespace Global.StandIns
 
         ''' <summary>
         ''' Rewrites what Jet and SQL Server take and SQLite does not: SELECT TOP n, Now() and
-        ''' GetDate(), and dates written as text in the month/day/year order that Jet reads, which
-        ''' are stored in the ISO form that SQLite reads back as dates.
+        ''' GetDate(), @@IDENTITY (the key that the connection's last insert got), and dates written
+        ''' as text in the month/day/year order that Jet reads, which are stored in the ISO form that
+        ''' SQLite reads back as dates.
         ''' </summary>
         Friend Shared Function Translate(ByVal sql As String) As String
             Dim top As Match = Regex.Match(sql, "^\s*SELECT\s+TOP\s+(\d+)\s+", RegexOptions.IgnoreCase)
             If top.Success Then sql = "SELECT " & sql.Substring(top.Length) & " LIMIT " & top.Groups(1).Value
             sql = Regex.Replace(sql, "\b(Now|GetDate)\(\)", "datetime('now','localtime')", RegexOptions.IgnoreCase)
+            sql = Regex.Replace(sql, "@@IDENTITY\b", "last_insert_rowid()", RegexOptions.IgnoreCase)
             Return Regex.Replace(sql, "'(\d{1,2}/\d{1,2}/\d{4}(?: \d{1,2}:\d{2}:\d{2}(?: [AP]M)?)?)'",
                 Function(d) "'" & Date.Parse(d.Groups(1).Value, CultureInfo.InvariantCulture).ToString("yyyy-MM-dd HH:mm:ss") & "'")
         End Function

@@ -35,6 +35,7 @@ Public Class NorthwindTests
         list.cmdRefresh.PerformClick()
         Assert.Equal("3 record(s)", list.lblTotal.Text)
         Assert.Equal(3, list.lvwCustomers.Items.Count)
+        Assert.Equal(11, list.lvwCustomers.Columns.Count)
     End Sub
 
     <Fact>
@@ -62,7 +63,7 @@ Public Class NorthwindTests
         detail.chkDiscontinued.Checked = True
         Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
         list.cmdRefresh.PerformClick()
-        Assert.Equal({"1", "Chai Tea", "1", "1", "10 boxes x 20 bags", "18", "39", "0", "10", "True"}, Texts(list.lvwProducts.Items(0)))
+        Assert.Equal({"1", "Chai Tea", "1", "1", "10 boxes x 20 bags", FormatCurrency(18), "39", "0", "10", "True"}, Texts(list.lvwProducts.Items(0)))
         Dim row As DataRow = Rows("SELECT * FROM Products WHERE ProductID = 1")(0)
         Assert.Equal(18D, row("UnitPrice"))
         Assert.Equal(True, row("Discontinued"))
@@ -93,9 +94,11 @@ Public Class NorthwindTests
         detail.txtCompanyName.Text = "QUICK-Stop"
         detail.txtCity.Text = "Cunewalde"
         Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        detail.txtCompanyName.Text = "QUICK-Stop Cunewalde"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
         list.cmdRefresh.PerformClick()
         Assert.Equal("5 record(s)", list.lblTotal.Text)
-        Assert.Equal("QUICK-Stop", Rows("SELECT CompanyName FROM Customers WHERE CustomerID = 'QUICK'")(0)(0))
+        Assert.Equal("QUICK-Stop Cunewalde", Rows("SELECT CompanyName FROM Customers WHERE CustomerID = 'QUICK'")(0)(0))
     End Sub
 
     <Fact>
@@ -108,10 +111,16 @@ Public Class NorthwindTests
         detail.txtHireDate.Text = "5/3/1993"
         detail.txtReportsTo.Text = "2"
         Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        detail.txtTitle.Text = "Sales Representative"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        Assert.Equal(4, Rows("SELECT * FROM Employees").Count)
         Dim row As DataRow = Rows("SELECT * FROM Employees WHERE EmployeeID = 4")(0)
         Assert.Equal("Peacock", row("LastName"))
+        Assert.Equal("Sales Representative", row("Title"))
         Assert.Equal(#9/19/1958#, row("BirthDate"))
         Assert.Equal(2, row("ReportsTo"))
+        Assert.Equal({"Delete record [4] are you sure?"}, Answering(DialogResult.Yes, Sub() detail.cmdDelete.PerformClick()))
+        Assert.Equal(3, Rows("SELECT * FROM Employees").Count)
     End Sub
 
     <Fact>
@@ -128,16 +137,67 @@ Public Class NorthwindTests
     End Sub
 
     <Fact>
-    Public Sub DeleteFromDetailForm()
+    Public Sub OrderLinesAreOpenedSavedAndDeletedOneByOne()
         mdi.myOrder_Details.PerformClick()
         Dim list As Order_DetailsList = mdi.MdiChildren.OfType(Of Order_DetailsList).Single()
-        list.lvwOrder_Details.Items(2).Selected = True
+        list.lvwOrder_Details.Items(4).Selected = True
         list.cmdDetail.PerformClick()
         Dim detail As Order_Details = mdi.MdiChildren.OfType(Of Order_Details).Single()
-        Assert.Equal({"Delete record [10249] are you sure?"}, Answering(DialogResult.Yes, Sub() detail.cmdDelete.PerformClick()))
+        Assert.Equal({"10250", "5", "7.70", "0.15"}, {detail.txtOrderID.Text, detail.txtProductID.Text, CStr(CDec(detail.txtUnitPrice.Text)), detail.txtDiscount.Text})
+        detail.txtQuantity.Text = "12"
+        Assert.Empty(Answering(DialogResult.OK, Sub() detail.cmdSave.PerformClick()))
+        Assert.Equal({15L, 12L}, Rows("SELECT Quantity FROM [Order Details] WHERE OrderID = 10250 ORDER BY ProductID").Cast(Of DataRow).Select(Function(r) CLng(r(0))))
+        Assert.Equal(0.15, Rows("SELECT Discount FROM [Order Details] WHERE ProductID = 5")(0)(0))
+        Assert.Equal({"Delete record [10250] are you sure?"}, Answering(DialogResult.Yes, Sub() detail.cmdDelete.PerformClick()))
         Assert.True(detail.IsDisposed)
-        Assert.Empty(Rows("SELECT * FROM [Order Details] WHERE OrderID = 10249"))
-        Assert.Equal(4, Rows("SELECT * FROM [Order Details]").Count)
+        Assert.Equal({4L}, Rows("SELECT ProductID FROM [Order Details] WHERE OrderID = 10250").Cast(Of DataRow).Select(Function(r) CLng(r(0))))
+        list.lvwOrder_Details.Items(0).Selected = True
+        Assert.Equal({"Delete selected record (s) are you sure?"}, Answering(DialogResult.Yes, Sub() list.cmdDelete.PerformClick()))
+        Assert.Equal({2L}, Rows("SELECT ProductID FROM [Order Details] WHERE OrderID = 10248").Cast(Of DataRow).Select(Function(r) CLng(r(0))))
+        Assert.Equal(3, list.lvwOrder_Details.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SaveUnderACommaDecimalCultureKeepsTheFraction()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim product As New Products()
+            product.KeyValue = 1
+            product.Show()
+            product.txtUnitPrice.Text = "18,5"
+            Assert.Empty(Answering(DialogResult.OK, Sub() product.cmdSave.PerformClick()))
+            Dim order As New Orders()
+            order.KeyValue = 10248
+            order.Show()
+            order.txtFreight.Text = "40,25"
+            Assert.Empty(Answering(DialogResult.OK, Sub() order.cmdSave.PerformClick()))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(18.5D, Rows("SELECT UnitPrice FROM Products WHERE ProductID = 1")(0)(0))
+        Assert.Equal(40.25D, Rows("SELECT Freight FROM Orders WHERE OrderID = 10248")(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ModuleAndDataLibHelpers()
+        Dim db As New DataLib()
+        Dim ds As New DataSet()
+        Assert.True(db.FillDataset("SELECT * FROM Shippers", ds, "Shippers"))
+        Assert.Equal(3, ds.Tables("Shippers").Rows.Count)
+        Dim cmd As IDbCommand = db.GetSQLCommand("DELETE FROM Shippers WHERE ShipperID = 3")
+        Assert.Equal(3, Rows("SELECT * FROM Shippers").Count)
+        cmd.ExecuteNonQuery()
+        Assert.Equal(2, Rows("SELECT * FROM Shippers").Count)
+        Dim form As New Form()
+        form.Show()
+        Assert.Equal("Record 1 of 3", ShowCurrentRecordNumber(ds.Tables("Shippers"), form))
+        Assert.Single(Answering(DialogResult.Yes, Sub() Assert.True(FormDetail_DeleteEntity(form, "Shippers", "ShipperID", "2", "Int32"))))
+        Assert.True(form.IsDisposed)
+        Assert.Equal(1, Rows("SELECT * FROM Shippers").Count)
+        Assert.Equal({"4", "10251", "10251"}, {New clsEmployees().SetEmployeesID(), New clsOrders().SetOrdersID(), New clsOrder_Details().SetOrder_DetailsID()})
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New clsCustomers().SetCustomersID())
+        Assert.StartsWith("classCustomers::SetCustomers::", ex.Message)
     End Sub
 
     <Fact>

@@ -117,6 +117,9 @@ Public Class Categories
         myCategories.UpdateRecord()
       Else
         myCategories.InsertRecord()
+        strKeyValue = myCategories.CategoryID
+        ' The key box shows the key that the insert got, so the next save keeps it.
+        txtCategoryID.Text = strKeyValue
       End If
     Catch ex As Exception
       Call UIErrorMessage(Me, ex, "Categories_cmdSearch_Click")

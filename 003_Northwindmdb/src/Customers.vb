@@ -158,6 +158,7 @@ Public Class Customers
                 myCustomers.UpdateRecord()
             Else
                 myCustomers.InsertRecord()
+                strKeyValue = myCustomers.CustomerID
             End If
 
         Catch ex As Exception

@@ -135,6 +135,8 @@ Public Class DataLib
                 myAdapter = New SqlDataAdapter(strSQL, ConnectionString)
             End If
             myAdapter.MissingSchemaAction = MissingSchemaAction.AddWithKey
+            ' The rows go into the table that the caller names.
+            myAdapter.TableMappings.Add("Table", strDatasetName)
             myAdapter.Fill(callerDataset)
             Return True
         Catch excp As Exception
@@ -173,8 +175,6 @@ Public Class DataLib
             ' Create the command object for the SQL statement passed in.
             GetSQLCommand = _mainConnection.CreateCommand
             GetSQLCommand.CommandText = strSQL
-            ' Execute the statement passed in as a text TSQL statement.
-            Call GetSQLCommand.ExecuteNonQuery()
         Catch excp As Exception
             Throw New Exception("DataLib::GetSQLCommand --> " & excp.Message, excp)
         End Try

@@ -144,6 +144,9 @@ Public Class Employees
                 myEmployees.UpdateRecord()
             Else
                 myEmployees.InsertRecord()
+                strKeyValue = CStr(myEmployees.EmployeeID)
+                ' The key box shows the key that the insert got, so the next save keeps it.
+                txtEmployeeID.Text = strKeyValue
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Employees_cmdSearch_Click")

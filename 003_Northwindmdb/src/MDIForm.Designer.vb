@@ -72,7 +72,7 @@ Partial Public Class MDIForm
         '
         'cmdExit
         '
-        Me.cmdExit.Index = 2
+        Me.cmdExit.Index = 9
         Me.cmdExit.Text = "E&xit"
         '
         'myCategories
@@ -117,7 +117,7 @@ Partial Public Class MDIForm
         '
         'MenuItem7
         '
-        Me.MenuItem7.Index = 1
+        Me.MenuItem7.Index = 8
         Me.MenuItem7.Text = "-"
         '
         'cmdSearch

@@ -20,9 +20,12 @@ Public Class Order_Details
 
             ' This replaces the bound object, so Bind_Controls must run after this for the text
             ' boxes to show the loaded record. Load does that, so set KeyValue before the form is
-            ' shown.
+            ' shown. A line is keyed by its order and its product: the ProductID set on the form's
+            ' object beforehand is kept.
+            Dim lngProductID As Long = myOrder_Details.ProductID
             myOrder_Details = New clsOrder_Details()
             myOrder_Details.OrderID = CLng(strKeyValue)
+            myOrder_Details.ProductID = lngProductID
             myOrder_Details.GetRecord()
 
         End Set
@@ -55,7 +58,7 @@ Public Class Order_Details
             SetFieldBindings(txtProductID, myOrder_Details, "ProductID", "ProductID", "long")
             SetFieldBindings(txtUnitPrice, myOrder_Details, "UnitPrice", "UnitPrice", "money")
             SetFieldBindings(txtQuantity, myOrder_Details, "Quantity", "Quantity", "long")
-            SetFieldBindings(txtDiscount, myOrder_Details, "Discount", "Discount", "long")
+            SetFieldBindings(txtDiscount, myOrder_Details, "Discount", "Discount", "decimal")
 
 
         Catch ex As Exception
@@ -80,7 +83,8 @@ Public Class Order_Details
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
 
-            FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue, strKeyType)
+            ' Only this line goes, not the order's other lines.
+            FormDetail_DeleteEntity(Me, strEntity, "ProductID = " & myOrder_Details.ProductID & " AND " & strKeyName, strKeyValue, strKeyType)
 
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Order Details_cmdDelete_Click")
@@ -129,6 +133,7 @@ Public Class Order_Details
                 myOrder_Details.UpdateRecord()
             Else
                 myOrder_Details.InsertRecord()
+                strKeyValue = CStr(myOrder_Details.OrderID)
             End If
 
         Catch ex As Exception

@@ -38,11 +38,17 @@ Partial Public Class Order_DetailsList
         Try
 
             If MsgBox("Delete selected record (s) are you sure?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                ' The list is reloaded only when the delete call returns True, so a declined or
-                ' failed delete leaves the shown rows as they were.
-                If ListView_DeleteEntity(lvwOrder_Details, Me, strKeyName, strEntity, strKeyType) = True Then
+                If lvwOrder_Details.SelectedItems.Count < 1 And lvwOrder_Details.CheckedItems.Count < 1 Then
+                    MsgBox("Please select a record to delete!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, Me.Text)
+                Else
+                    ' A line is keyed by its order and its product, so each selected or checked line
+                    ' is deleted by both and the order's other lines stay.
+                    For Each RecDetail As ListViewItem In lvwOrder_Details.Items
+                        If RecDetail.Selected Or RecDetail.Checked Then
+                            DeleteEntity_by_Key("ProductID = " & RecDetail.SubItems(1).Text & " AND " & strKeyName, strEntity, CStr(RecDetail.Tag), Me, strKeyType)
+                        End If
+                    Next
                     LoadMainListView()
-
                 End If
             End If
 
@@ -111,6 +117,7 @@ Partial Public Class Order_DetailsList
                 frm.MdiParent = MdiParent
                 'NOTE: SET the MDI parent to avoid the form being left behind 
                 'and cannot be accessed else where 
+                frm.myOrder_Details.ProductID = lvwOrder_Details.SelectedItems(0).SubItems(1).Text
                 frm.KeyValue = lvwOrder_Details.SelectedItems(0).Tag
                 frm.Show()
             End If

@@ -171,8 +171,8 @@ Public Class Orders
         Try
             'End Edit
             BindingContext(myOrders).EndCurrentEdit()
-            ' strKeyValue is filled only through KeyValue, so a form opened without a key, such as
-            ' one from New, always inserts.
+            ' strKeyValue is filled through KeyValue or by the first insert, so a form opened without
+            ' a key, such as one from New, inserts once and then updates that order.
             If Len(strKeyValue) > 0 Then
                 ' record exists, so update it
                 myOrders.UpdateRecord()
@@ -180,6 +180,9 @@ Public Class Orders
             Else
                 ' new record
                 myOrders.InsertRecord()
+                strKeyValue = CStr(myOrders.OrderID)
+                ' The key box shows the key that the insert got, so the next save keeps it.
+                txtOrderID.Text = strKeyValue
             End If
 
         Catch exp As Exception

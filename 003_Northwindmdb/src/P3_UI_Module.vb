@@ -63,7 +63,7 @@ Module P3_UI_Module
                 Dim myBinding As New Binding( _
                   "Text", thisDataSource, strFieldName)
 
-                AddHandler myBinding.Format, AddressOf StringToDouble
+                AddHandler myBinding.Parse, AddressOf StringToDouble
                 thisControl.DataBindings.Add(myBinding)
 
         End Select
@@ -146,8 +146,8 @@ Module P3_UI_Module
     Sub PreviousRecord(ByVal thisDataset As DataTable, ByVal thisForm As Form)
         thisForm.BindingContext(thisDataset).Position -= 1
     End Sub
-    Function ShowCurrentRecordNumber(ByVal thisDataset As DataTable, ByVal thisForm As Form) As Long
-        Return CLng("Record " & CStr(thisForm.BindingContext(thisDataset).Position + 1) & " of " & CStr(thisDataset.Rows.Count))
+    Function ShowCurrentRecordNumber(ByVal thisDataset As DataTable, ByVal thisForm As Form) As String
+        Return "Record " & CStr(thisForm.BindingContext(thisDataset).Position + 1) & " of " & CStr(thisDataset.Rows.Count)
     End Function
 
     Sub SmallIntToBoolean( _
@@ -320,6 +320,7 @@ Module P3_UI_Module
             ' TO AVOID DUPLICATION OF ROWS
 
             ctlListView.Items.Clear()
+            If BuildHeaders Then ctlListView.Columns.Clear()
             ctlListView.View = View.Details
 
             ' Any positive ImageNumber becomes 1, so image index 1 is the only one ever applied.
@@ -391,7 +392,7 @@ Module P3_UI_Module
                 For Each dcColumn In DT.Columns
                     If skipLeft Then
                         lvsub = New ListViewItem.ListViewSubItem()
-                        If dcColumn.DataType.Name = "money" Then
+                        If dcColumn.DataType.Name = "Decimal" Then
                             lvsub.Text = Format(Row.Item(dcColumn.ColumnName) & "", "currency")
                         Else
                             lvsub.Text = Row.Item(dcColumn.ColumnName).ToString() & ""
@@ -459,6 +460,7 @@ Module P3_UI_Module
             ' error message.
             If DeleteEntity_by_Key(strKeyName, strEntity, strKeyValue, myForm, strKeyType) Then
                 myForm.Close()
+                Return True
             End If
 
         End If

@@ -131,12 +131,15 @@ Partial Public Class Products
             ' Pushes the value still being edited in the focused control into myProducts; without
             ' this, the last field typed may not be saved.
             Me.BindingContext(myProducts).EndCurrentEdit()
-            ' A key is stored only through KeyValue, so a form opened without one has an empty key
-            ' and inserts. Len of an unset string is 0.
+            ' A key is stored through KeyValue or by the first insert, so a form opened without one
+            ' has an empty key and inserts once. Len of an unset string is 0.
             If Len(strKeyValue) > 0 Then
                 myProducts.UpdateRecord()
             Else
                 myProducts.InsertRecord()
+                strKeyValue = CStr(myProducts.ProductID)
+                ' The key box shows the key that the insert got, so the next save keeps it.
+                txtProductID.Text = strKeyValue
             End If
 
         Catch ex As Exception

@@ -194,6 +194,9 @@ Public Class Shippers : Inherits System.Windows.Forms.Form
                 myShippers.UpdateRecord()
             Else
                 myShippers.InsertRecord()
+                strKeyValue = CStr(myShippers.ShipperID)
+                ' The key box shows the key that the insert got, so the next save keeps it.
+                txtShipperID.Text = strKeyValue
             End If
 
         Catch ex As Exception

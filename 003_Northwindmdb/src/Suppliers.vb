@@ -128,13 +128,16 @@ Partial Public Class Suppliers
             ' Pushes any edit still pending in a bound text box into mySuppliers, so the field
             ' being typed in when Save is pressed is included in the record written.
             Me.BindingContext(mySuppliers).EndCurrentEdit()
-            ' strKeyValue is set only by the KeyValue setter, so a form opened without a key (for
-            ' example from New) has an empty key and Save inserts; once a key is set, Save updates
-            ' that record.
+            ' strKeyValue is set by the KeyValue setter or by the first insert, so a form opened
+            ' without a key (for example from New) has an empty key and Save inserts; once a key is
+            ' set, Save updates that record.
             If VB.Len(strKeyValue) > 0 Then
                 mySuppliers.UpdateRecord()
             Else
                 mySuppliers.InsertRecord()
+                strKeyValue = CStr(mySuppliers.SupplierID)
+                ' The key box shows the key that the insert got, so the next save keeps it.
+                txtSupplierID.Text = strKeyValue
             End If
         Catch exp As Exception
             UIErrorMessage(Me, exp, "Suppliers_cmdSearch_Click")

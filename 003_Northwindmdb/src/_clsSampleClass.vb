@@ -94,6 +94,7 @@ Public Class clsProducts
 
 
             DL.ExecuteSQL(SQL)
+            ProductID = DL.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
 
 
         Catch ex As Exception
@@ -119,7 +120,7 @@ Public Class clsProducts
             SQL &= "SupplierID = " & m_SupplierID & "  ,"
             SQL &= "CategoryID = " & m_CategoryID & "  ,"
             SQL &= "QuantityPerUnit = '" & FixSQL(m_QuantityPerUnit) & "',"
-            SQL &= "UnitPrice = " & m_UnitPrice & "  ,"
+            SQL &= "UnitPrice = " & m_UnitPrice.ToString(Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL &= "UnitsInStock = " & m_UnitsInStock & "  ,"
             SQL &= "UnitsOnOrder = " & m_UnitsOnOrder & "  ,"
             SQL &= "ReorderLevel = " & m_ReorderLevel & "  ,"
@@ -246,7 +247,7 @@ Public Class clsProducts
 
             Dim SQL As String
 
-            SQL = "SELECT max(convert(int,right(ProductID,(len(ProductID))))) + 1 AS Total FROM [Products] "
+            SQL = "SELECT max(ProductID) + 1 AS Total FROM [Products] "
 
             DT = DL.GetDataTable(SQL)
 
@@ -445,6 +446,7 @@ Public Class clsShippers
             SQL &= "'" & FixSQL(m_Phone) & "'"
 
             DL.ExecuteSQL(SQL)
+            ShipperID = DL.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
 
 
         Catch ex As Exception
@@ -583,7 +585,7 @@ Public Class clsShippers
 
             Dim SQL As String
 
-            SQL = "SELECT max(convert(int,right(ShipperID,(len(ShipperID))))) + 1 AS Total FROM [Shippers] "
+            SQL = "SELECT max(ShipperID) + 1 AS Total FROM [Shippers] "
 
             DT = DL.GetDataTable(SQL)
 

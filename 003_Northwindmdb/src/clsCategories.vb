@@ -131,6 +131,7 @@ Public Class clsCategories
             strSQL = strSQL & CStr(m_Picture)
 
             fData.ExecuteSQL(strSQL)
+            CategoryID = fData.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
 
         Catch ex As Exception
             Throw New Exception("classCategories::InsertRecord::Error occured." & ex.Message, ex)
@@ -230,7 +231,7 @@ Public Class clsCategories
             Throw New Exception("clsCategories::GetRecord::Error occured." & ex.Message, ex)
         Finally
 
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
 
         End Try
     End Sub
@@ -240,7 +241,7 @@ Public Class clsCategories
         Dim dt As DataTable
         Try
             Dim strSQL As String
-            strSQL = "SELECT max(convert(int,right(CategoryID,(len(CategoryID))))) + 1 AS Total FROM [Categories] "
+            strSQL = "SELECT max(CategoryID) + 1 AS Total FROM [Categories] "
 
             dt = fData.GetDataTable(strSQL)
 
@@ -249,7 +250,7 @@ Public Class clsCategories
         Catch ex As Exception
             Throw New Exception("classCategories::SetCategories::Error occured." & ex.Message, ex)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Function
 

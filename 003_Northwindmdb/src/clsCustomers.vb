@@ -285,7 +285,7 @@ strSQL &= " WHERE CustomerID = '" & FixSQL(CustomerID) & "'"
             ' Fail
             Throw New Exception("clsCustomers::GetRecord::Error occured." & objException.Message, objException)
         Finally
-            dtLocal.Dispose()
+            If Not dtLocal Is Nothing Then dtLocal.Dispose()
         End Try
     End Sub
     Public Function SetCustomersID() As String
@@ -301,7 +301,7 @@ strSQL &= " WHERE CustomerID = '" & FixSQL(CustomerID) & "'"
             ' Fail
             Throw New Exception("classCustomers::SetCustomers::Error occured." & objException.Message, objException)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Function
 

@@ -123,6 +123,7 @@ Public Class clsEmployees
             sSql = sSql & "'" & FixSQL(m_Notes) & "',"
             sSql = sSql & "" & FixSQL(m_ReportsTo) & ""
             dl.ExecuteSQL(sSql)
+            EmployeeID = dl.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
         Catch ex As Exception
             Throw New Exception("classEmployees::InsertRecord::Error occured." & ex.Message, ex)
         Finally
@@ -212,7 +213,7 @@ Public Class clsEmployees
         Catch ex As Exception
             Throw New Exception("clsEmployees::GetRecord::Error occured." & ex.Message, ex)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Sub
 
@@ -392,13 +393,13 @@ Public Class clsEmployees
         Dim dt As DataTable
 
         Try
-            Dim sSql As String = "SELECT max(convert(int,right(EmployeeID,(len(EmployeeID))))) + 1 AS Total FROM [Employees] "
+            Dim sSql As String = "SELECT max(EmployeeID) + 1 AS Total FROM [Employees] "
             dt = dl.GetDataTable(sSql)
             SetEmployeesID = Trim(dt.Rows(0).Item("Total") & "")
         Catch ex As Exception
             Throw New Exception("classEmployees::SetEmployees::Error occured." & ex.Message, ex)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Function
 

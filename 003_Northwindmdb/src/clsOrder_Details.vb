@@ -7,7 +7,7 @@ Public Class clsOrder_Details
 	Private m_ProductID As Long	=	0
 	Private m_UnitPrice As Decimal	=	0	
 	Private m_Quantity As Long	=	0
-	Private m_Discount As Long	=	0
+	Private m_Discount As Double	=	0
 	Private snapshot_time As String
 	'' Events ''
 	Public Event Quantity_Changed As EventHandler
@@ -56,11 +56,11 @@ Public Class clsOrder_Details
 		End Set
 	End Property
 	'' Property Discount
-	Public Property Discount() As Long
+	Public Property Discount() As Double
 		Get
 			Return m_Discount
 		End Get
-		Set( Value As Long )
+		Set( Value As Double )
 			m_Discount = Value
 			RaiseEvent Discount_Changed( Me, New EventArgs() )
 		End Set
@@ -126,10 +126,10 @@ Public Class clsOrder_Details
 			strSQL = "UPDATE [Order Details] SET "
 			strSQL = strSQL & "OrderID = " & m_OrderID & "  ,"
 			strSQL = strSQL & "ProductID = " & m_ProductID & "  ,"
-			strSQL = strSQL & "UnitPrice = " & m_UnitPrice & "  ,"
+			strSQL = strSQL & "UnitPrice = " & m_UnitPrice.ToString(Globalization.CultureInfo.InvariantCulture) & "  ,"
 			strSQL = strSQL & "Quantity = " & m_Quantity & "  ,"
-			strSQL = strSQL & "Discount = " & m_Discount & "  "
-			strSQL = strSQL & " WHERE OrderID = " & OrderID & ""
+			strSQL = strSQL & "Discount = " & m_Discount.ToString(Globalization.CultureInfo.InvariantCulture) & "  "
+			strSQL = strSQL & " WHERE OrderID = " & OrderID & " AND ProductID = " & ProductID
 			objLib.ExecuteSQL(strSQL)
 		Catch ex As Exception
 			Throw New Exception("classOrder Details::UpdateRecord::Error occured." & ex.Message, ex)
@@ -142,7 +142,7 @@ Public Class clsOrder_Details
 		Try
 			Dim strSQL As String
 			strSQL = "DELETE FROM  [Order Details]"
-			strSQL = strSQL & " WHERE  OrderID = " & m_OrderID & ""
+			strSQL = strSQL & " WHERE  OrderID = " & m_OrderID & " AND ProductID = " & m_ProductID
 			objLib.ExecuteSQL(strSQL)
 		Catch ex As Exception
 			Throw New Exception("classOrder Details::DeleteRecord::Error occured." & ex.Message, ex)
@@ -172,7 +172,7 @@ Public Class clsOrder_Details
 		Dim tbl As DataTable
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT *, Now() AS snapshot_time FROM [Order Details] WHERE OrderID = " & OrderID & ""
+			strSQL = "SELECT *, Now() AS snapshot_time FROM [Order Details] WHERE OrderID = " & OrderID & " AND ProductID = " & ProductID
 
 			tbl = objLib.GetDataTable(strSQL)
 			If( tbl.Rows.Count < 1 ) Then
@@ -196,7 +196,7 @@ Public Class clsOrder_Details
 		Dim tbl As DataTable
 		Try
 			Dim strSQL As String
-	   		strSQL = "SELECT max(convert(int,right(OrderID,(len(OrderID))))) + 1 AS Total FROM [Order Details] "
+	   		strSQL = "SELECT max(OrderID) + 1 AS Total FROM [Order Details] "
 			tbl = objLib.GetDataTable(strSQL)
 			Return Trim(tbl.Rows(0)("Total") & "")
 		Catch ex As Exception

@@ -274,6 +274,7 @@ Public Sub InsertRecord()
         strSQL &= "'" & FixSQL(Me.m_ShipCountry) & "'"
 
         db.ExecuteSQL(strSQL)
+        Me.OrderID = db.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
 
     Catch ex As Exception
         Throw New Exception("classOrders::InsertRecord::Error occured." & _
@@ -292,7 +293,7 @@ Public Sub UpdateRecord()
         strSQL &= "RequiredDate = '" & FixSQL(Me.m_RequiredDate) & "',"
         strSQL &= "ShippedDate = " & IIf(Len(Me.m_ShippedDate) > 0, "'" & FixSQL(Me.m_ShippedDate) & "'", "Null") & ","
         strSQL &= "ShipVia = " & Me.m_ShipVia & "  ,"
-        strSQL &= "Freight = " & Me.m_Freight & "  ,"
+        strSQL &= "Freight = " & Me.m_Freight.ToString(Globalization.CultureInfo.InvariantCulture) & "  ,"
         strSQL &= "ShipName = '" & FixSQL(Me.m_ShipName) & "',"
         strSQL &= "ShipAddress = '" & FixSQL(Me.m_ShipAddress) & "',"
         strSQL &= "ShipCity = '" & FixSQL(Me.m_ShipCity) & "',"
@@ -397,7 +398,7 @@ Public Function SetOrdersID() As String
 
         Dim strSELECT As String
 
-        strSELECT = "SELECT max(convert(int,right(OrderID,(len(OrderID))))) + 1 AS Total FROM [Orders] "
+        strSELECT = "SELECT max(OrderID) + 1 AS Total FROM [Orders] "
 
         dt = db.GetDataTable(strSELECT)
 

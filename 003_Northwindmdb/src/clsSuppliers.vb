@@ -202,6 +202,7 @@ Public Class clsSuppliers
 			strSQL = strSQL & "'" & FixSQL(m_HomePage) & "'"
 			'//
 			Call oDataLib.ExecuteSQL(strSQL)
+			SupplierID = oDataLib.GetSQLCommand("SELECT @@IDENTITY").ExecuteScalar()
 			'//
 			'//             
 		Catch exError As Exception
@@ -331,7 +332,7 @@ Public Class clsSuppliers
 			Throw New Exception("clsSuppliers::GetRecord::Error occured." & exError.Message, exError)
 			'//
 		Finally
-			dtGetRecord.Dispose()
+			If Not dtGetRecord Is Nothing Then dtGetRecord.Dispose()
 		End Try
 		'//
 	End Sub
@@ -343,7 +344,7 @@ Public Class clsSuppliers
 		
 		Try
 			'// Get SQL Statement
-			strSQL = "SELECT max(convert(int,right(SupplierID,(len(SupplierID))))) + 1 AS Total FROM [Suppliers] "
+			strSQL = "SELECT max(SupplierID) + 1 AS Total FROM [Suppliers] "
 			'//
 			dtCheck = oDataLib.GetDataTable(strSQL)
 			'// Return Next Supplier ID
@@ -354,7 +355,7 @@ Public Class clsSuppliers
 			Throw New Exception("classSuppliers::SetSuppliers::Error occured." & exError.Message, exError)
 			'//
 		Finally
-			dtCheck.Dispose()
+			If Not dtCheck Is Nothing Then dtCheck.Dispose()
 		End Try
 		'//
 	
