@@ -193,8 +193,9 @@ Public Class WizardTests
         Assert.Equal({"No code components were selected!"}, Click(wizard.cmdNext))
         wizard.chkBL.Checked = True
         wizard.optFull.Checked = False
-        Assert.Equal({"The Project or Stand-alone option was not specified!"}, Click(wizard.cmdNext))
-        Assert.Equal(2, wizard.iIndex)
+        Assert.Empty(Click(wizard.cmdNext))
+        Assert.Equal(3, wizard.iIndex)
+        wizard.cmdBack.PerformClick()
         wizard.optFull.Checked = True
         wizard.cmdCodeTargetASP.Checked = True
         Assert.False(wizard.optFull.Enabled)
@@ -233,6 +234,7 @@ Public Class WizardTests
     <Fact>
     Public Sub GenerateWindowsFormsProjectFromAccess()
         Start(0)
+        wizard.txtAPassword.Text = "secret"
         Click(wizard.cmdLoadSample)
         ChooseAllUpToOutput(web:=False)
         Dim said As List(Of String) = Click(wizard.cmdFinish, DialogResult.Yes)
@@ -252,6 +254,7 @@ Public Class WizardTests
         Assert.Contains("CustomerID", File.ReadAllText(Path.Combine(output, "CustomersList.vb")))
         Assert.Equal(output, GetSetting(wizard.ProductName, "settings", "output_path", ""))
         Assert.Equal(Path.Combine(programFolder, "northwind.mdb"), GetSetting(wizard.ProductName, "settings", "db_filename", ""))
+        Assert.Equal("", GetSetting(wizard.ProductName, "settings", "pwda", "not saved"))
     End Sub
 
     <Fact>
@@ -271,12 +274,57 @@ Public Class WizardTests
             If table = "Orders" Then
                 Dim shippedOrNull As String = "IIf(Len(m_ShippedDate) > 0, ""'"" & FixSQL(m_ShippedDate) & ""'"", ""Null"")"
                 Assert.Contains("SQL = SQL & " & shippedOrNull, insert)
-                Assert.Contains("SQL = SQL & ""ShippedDate = "" & " & shippedOrNull, cls)
+                Assert.Contains("SQL = SQL & ""[ShippedDate] = "" & " & shippedOrNull, cls)
             End If
         Next
         Assert.Contains("FixSQL(m_CompanyName)", File.ReadAllText(Path.Combine(output, "clsCustomers.vb")))
         Assert.Contains("If LCase(strKeyType) = ""string""", File.ReadAllText(Path.Combine(output, "basCommonFunctions.vb")))
         Assert.Contains("strEntity As String = ""[Order Details]""", File.ReadAllText(Path.Combine(output, "Order_DetailsList.vb")))
+    End Sub
+
+    ''' <summary>Asserts that the written file holds each of the given lines, and none of the unwanted ones.</summary>
+    Private Sub AssertWritten(ByVal file As String, ByVal lines As String(), Optional ByVal unwanted As String() = Nothing)
+        Dim text As String = IO.File.ReadAllText(Path.Combine(output, file))
+        For Each line As String In lines
+            Assert.Contains(line, text)
+        Next
+        For Each line As String In If(unwanted, New String() {})
+            Assert.DoesNotContain(line, text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub GeneratedCodeFitsNamesWithSpacesAndKeepsTheInsertedKey()
+        Dim db As New CodeGenDataLib.DataLib()
+        db.DBType = "Microsoft Access"
+        db.Filename = Path.Combine(programFolder, "northwind.mdb")
+        db.ExecuteSQL("CREATE TABLE [Order Notes] ([Note ID] INTEGER PRIMARY KEY AUTOINCREMENT, [Note Text] VARCHAR, [Weight] REAL, [Checked] BIT, [Price] CURRENCY, [Ratio] DOUBLE)")
+        For Each web As Boolean In {False, True}
+            Start(0)
+            wizard.txtAPassword.Text = "p&w<""x"
+            wizard.chkWebSeparate.Checked = True
+            Click(wizard.cmdLoadSample)
+            ChooseAllUpToOutput(web)
+            Click(wizard.cmdFinish, DialogResult.Yes)
+            wizard.Close()
+        Next
+        AssertWritten("clsOrder_Notes.vb", {"SQL = SQL & ""[Note Text],""", "Note_ID = myDataLib.GetSQLCommand(""SELECT @@IDENTITY"").ExecuteScalar()",
+            "Note_ID = IIf(IsDBNull(myTable.Rows(0).Item(""Note ID"")), 0, myTable.Rows(0).Item(""Note ID""))", "WHERE [Note ID] = "" & Note_ID",
+            "WHERE  [Note ID] = "" & m_Note_ID", "Private m_Weight as Double", "[Price] = "" & m_Price.ToString(System.Globalization.CultureInfo.InvariantCulture)",
+            "SQL = ""SELECT max([Note ID]) + 1 AS Total FROM [Order Notes] """, "If Not myTable Is Nothing Then myTable.Dispose()"})
+        AssertWritten("Order_Notes.vb", {"myOrder_Notes.Note_ID = strKeyValue", "If Len(strKeyValue) > 0 Then", "strKeyValue = myOrder_Notes.Note_ID",
+            "txtNote_ID.Text = strKeyValue", "Me.chkChecked.Name = ""chkChecked""", """Price"", ""Price"", ""money"")"}, {"""Ratio"", ""Ratio"", ""boolean"")"})
+        AssertWritten("Order_Notes.resx", {"<value>Order_Notes</value>"})
+        AssertWritten("Order_NotesList.vb", {"strSQL = ""select [Note ID],"})
+        AssertWritten("DataLib.vb", {"password=p&w<""""x;""", "myDA.TableMappings.Add(""Table"", strDatasetName)"}, {"GetSQLCommand.ExecuteNonQuery()"})
+        AssertWritten("basCommonFunctions.vb", {"GetSQLCommand(""DELETE FROM "" & strEntity & "" WHERE ["" & strKeyName & ""] = @KeyValue"")", "myParameter.Value = strKeyValue",
+            "Function ShowCurrentRecordNumber(ByVal thisDataset As DataTable, ByVal thisForm As Form) As String", "If Not IsDBNull(e.Value) Then e.Value = CType(e.Value, Decimal)",
+            "If ImageNumber < 1 Then ImageNumber = 1", "AddHandler ctlBinding.Parse, AddressOf StringToDouble", "If myCol.DataType.Name = ""Decimal"" Then"})
+        Dim config As New Xml.XmlDocument()
+        config.Load(Path.Combine(output, "app.config"))
+        Assert.EndsWith(";password=p&w<""x;", config.SelectSingleNode("//add[@key='ConnectionString']/@value").Value)
+        AssertWritten("Order_Notes.aspx.vb", {"myOrder_Notes.Note_ID = txtKeyValue.Text", "myOrder_Notes.InsertRecord()" & vbCrLf & "                    txtKeyValue.Text = myOrder_Notes.Note_ID"})
+        AssertWritten("Order_Notes_list.aspx.vb", {"order by [Note ID]""", "DELETE from [Order Notes] where [Note ID] ="})
     End Sub
 
     <Theory>

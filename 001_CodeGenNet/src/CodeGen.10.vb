@@ -169,7 +169,7 @@ Partial Public Class CodeGen
             GetWebUI_List_ASPX_All &= vbCrLf & "        Dim CommandText As String"
             GetWebUI_List_ASPX_All &= vbCrLf & "    "
             GetWebUI_List_ASPX_All &= vbCrLf & "        If SortField = String.Empty Then"
-            GetWebUI_List_ASPX_All &= vbCrLf & "            CommandText = " & Chr(34) & "select " & Get_SQL_Fields(myTable, colPrimaryKey, 6) & " from [" & strTName & "] order by " & colPrimaryKey.ColumnName & Chr(34)
+            GetWebUI_List_ASPX_All &= vbCrLf & "            CommandText = " & Chr(34) & "select " & Get_SQL_Fields(myTable, colPrimaryKey, 6) & " from [" & strTName & "] order by [" & colPrimaryKey.ColumnName & "]" & Chr(34)
             GetWebUI_List_ASPX_All &= vbCrLf & "        Else"
             GetWebUI_List_ASPX_All &= vbCrLf & "            CommandText = " & Chr(34) & "select " & Get_SQL_Fields(myTable, colPrimaryKey, 6) & " from [" & strTName & "] order by  " & Chr(34) & " & SortField"
             GetWebUI_List_ASPX_All &= vbCrLf & "        End If"
@@ -269,9 +269,9 @@ Partial Public Class CodeGen
                 Or (colPrimaryKey.DataType.Name = "datetime") Or (colPrimaryKey.DataType.Name = "Date/Time") Or (colPrimaryKey.DataType.Name = "Date") _
                 Or (colPrimaryKey.DataType.Name = "Time") Or (colPrimaryKey.DataType.Name = "Datetime")) Then
 
-                GetWebUI_List_ASPX_All &= vbCrLf & "            Dim sSQL as string  =" & Chr(34) & "DELETE from [" & strTName & "] where " & colPrimaryKey.ColumnName & " ='" & Chr(34) & " & keyValue.Replace(" & Chr(34) & "'" & Chr(34) & ", " & Chr(34) & "''" & Chr(34) & ") & " & Chr(34) & "'" & Chr(34)
+                GetWebUI_List_ASPX_All &= vbCrLf & "            Dim sSQL as string  =" & Chr(34) & "DELETE from [" & strTName & "] where [" & colPrimaryKey.ColumnName & "] ='" & Chr(34) & " & keyValue.Replace(" & Chr(34) & "'" & Chr(34) & ", " & Chr(34) & "''" & Chr(34) & ") & " & Chr(34) & "'" & Chr(34)
             Else
-                GetWebUI_List_ASPX_All &= vbCrLf & "            Dim sSQL as string  =" & Chr(34) & "DELETE from [" & strTName & "] where " & colPrimaryKey.ColumnName & " =" & Chr(34) & " & keyValue & " & Chr(34) & Chr(34)
+                GetWebUI_List_ASPX_All &= vbCrLf & "            Dim sSQL as string  =" & Chr(34) & "DELETE from [" & strTName & "] where [" & colPrimaryKey.ColumnName & "] =" & Chr(34) & " & keyValue & " & Chr(34) & Chr(34)
             End If
             GetWebUI_List_ASPX_All &= vbCrLf
             GetWebUI_List_ASPX_All &= vbCrLf & "            Dim myDataLib As New DataLib"

@@ -59,17 +59,17 @@ Partial Public Class CodeGen
                 (colPrimaryKey.DataType.Name = "Datetime") Then
                 ' For text, GUID and date keys, the generated code doubles single quotes in the
                 ' key value and wraps it in quotes, so a key of O'Brien is sent as 'O''Brien'.
-                strWork += vbCrLf + "			SQL = ""SELECT *," + myTime + " AS snapshot_time FROM [" & strTName & "] WHERE " & _
-                            colPrimaryKey.ColumnName & " = '"" & Replace(" & _
-                            colPrimaryKey.ColumnName & ", ""'"", ""''"") & ""'"""
+                strWork += vbCrLf + "			SQL = ""SELECT *," + myTime + " AS snapshot_time FROM [" & strTName & "] WHERE [" & _
+                            colPrimaryKey.ColumnName & "] = '"" & Replace(" & _
+                            Replace(colPrimaryKey.ColumnName, " ", "_") & ", ""'"", ""''"") & ""'"""
 
 
             Else
                 ' For any other key type, the value is appended unquoted, and the trailing "" in
                 ' the generated line turns the whole expression into a string.
-                strWork += vbCrLf + "			SQL = ""SELECT *," + myTime + " AS snapshot_time FROM [" & strTName & "] WHERE " & _
-                           colPrimaryKey.ColumnName & " = "" & " & _
-                           colPrimaryKey.ColumnName & " & """""
+                strWork += vbCrLf + "			SQL = ""SELECT *," + myTime + " AS snapshot_time FROM [" & strTName & "] WHERE [" & _
+                           colPrimaryKey.ColumnName & "] = "" & " & _
+                           Replace(colPrimaryKey.ColumnName, " ", "_") & " & """""
             End If
 
             strWork += vbCrLf + "			    myTable = myDataLib.GetDataTable(SQL)"
@@ -88,16 +88,16 @@ Partial Public Class CodeGen
                 If (myColumn.DataType.Name = "Boolean") Or _
                     (myColumn.DataType.Name = "Bit") Then
                     ' A null bit column becomes 0, which is False in the Boolean property.
-                    strWork += vbCrLf + "                      " + myColumn.ColumnName + " = IIf(IsDBNull(myTable.Rows(0).Item(""" & _
-                       Replace(myColumn.ColumnName, " ", "_") & """)), 0, " & _
-                       "CBool(myTable.Rows(0).Item(""" & Replace(myColumn.ColumnName, " ", "_") & """)) ) "
+                    strWork += vbCrLf + "                      " + Replace(myColumn.ColumnName, " ", "_") + " = IIf(IsDBNull(myTable.Rows(0).Item(""" & _
+                       myColumn.ColumnName & """)), 0, " & _
+                       "CBool(myTable.Rows(0).Item(""" & myColumn.ColumnName & """)) ) "
 
                 ElseIf (myColumn.DataType.Name <> "Image") And _
                         (myColumn.DataType.Name <> "Binary") And _
                         (myColumn.DataType.Name <> "Byte[]") Then
                     If (myColumn.ColumnName = "password") Then
-                        strWork += vbCrLf + "                  " + myColumn.ColumnName + " = QuareRixEncrypt(myTable.Rows(0).Item(""" & _
-                           Replace(myColumn.ColumnName, " ", "_") & """)) & """""
+                        strWork += vbCrLf + "                  " + Replace(myColumn.ColumnName, " ", "_") + " = QuareRixEncrypt(myTable.Rows(0).Item(""" & _
+                           myColumn.ColumnName & """)) & """""
                     Else
                         If (myColumn.DataType.Name = "String") Or _
                             (myColumn.DataType.Name = "Guid") Or _
@@ -106,13 +106,13 @@ Partial Public Class CodeGen
                             ' These four types must match the String branch in GetMembers, because
                             ' each generated assignment has to fit the type of the property it
                             ' writes; the two lists have to change together.
-                            strWork += vbCrLf + "                  " + myColumn.ColumnName + " = myTable.Rows(0).Item(""" & _
-                                Replace(myColumn.ColumnName, " ", "_") & """).ToString & """""
+                            strWork += vbCrLf + "                  " + Replace(myColumn.ColumnName, " ", "_") + " = myTable.Rows(0).Item(""" & _
+                                myColumn.ColumnName & """).ToString & """""
                         Else
                             ' Null numeric columns become 0 rather than being left unset.
-                            strWork += vbCrLf + "                  " + myColumn.ColumnName + " = IIf(IsDBNull(myTable.Rows(0).Item(""" & _
-                               Replace(myColumn.ColumnName, " ", "_") & """)), 0, " & _
-                               "myTable.Rows(0).Item(""" & Replace(myColumn.ColumnName, " ", "_") & """)) "
+                            strWork += vbCrLf + "                  " + Replace(myColumn.ColumnName, " ", "_") + " = IIf(IsDBNull(myTable.Rows(0).Item(""" & _
+                               myColumn.ColumnName & """)), 0, " & _
+                               "myTable.Rows(0).Item(""" & myColumn.ColumnName & """)) "
                         End If
                     End If
                 End If
@@ -122,7 +122,7 @@ Partial Public Class CodeGen
             strWork += vbCrLf + "		    ' // some error occured. Bubble it to caller and encapsulate Exception object"
             strWork += vbCrLf + "		    Throw New Exception(""cls" & strTName & "::GetRecord::Error occured."" & ex.message, ex)"
             strWork += vbCrLf + "	    Finally"
-            strWork += vbCrLf + "		    myTable.Dispose()"
+            strWork += vbCrLf + "		    If Not myTable Is Nothing Then myTable.Dispose()"
             strWork += vbCrLf + "	    End Try"
             strWork += vbCrLf + "  End Sub"
 
@@ -196,7 +196,8 @@ Partial Public Class CodeGen
                     End If
                     strProperties += vbCrLf + "        End Set"
                     strProperties += vbCrLf + "    End Property"
-                ElseIf (myColumn.DataType.Name = "Double") Then
+                ElseIf (myColumn.DataType.Name = "Double") Or _
+                   (myColumn.DataType.Name = "Single") Then
                     strWork += vbCrLf + "    Private m_" + Replace(myColumn.ColumnName, " ", "_") + " as Double  = 0 '" + myColumn.DataType.Name
 
                     ' *** Create property

@@ -62,7 +62,7 @@ Partial Public Class CodeGen
 			strTPurrs += vbCrLf + "            strKeyValue = Value"
 			' The setter stores the key, copies it to the member named after the key column, and
 			' then reloads the form through GetRecord().
-			strTPurrs += vbCrLf + "            " & colPrimaryKey.ColumnName & " = strKeyValue"
+			strTPurrs += vbCrLf + "            " & Replace(colPrimaryKey.ColumnName, " ", "_") & " = strKeyValue"
 			strTPurrs += vbCrLf + "            GetRecord()"
 			strTPurrs += vbCrLf + "        End Set"
 			strTPurrs += vbCrLf + "    End Property"
@@ -136,7 +136,7 @@ Partial Public Class CodeGen
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & "'"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "'" & vbTab & "If successfull then lets load the record from DB"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "'"
-			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "txtCODEGen_Status.Text = ""Record saved successfully!"
+			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "txtCODEGen_Status.Text = ""Record saved successfully!"""
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "GetRecord()"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "LoadFields(my" & Replace(strTName, " ", "_") & ")"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & "Catch ex As Exception"
@@ -146,7 +146,7 @@ Partial Public Class CodeGen
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & "End Try"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & "End Sub"
 			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & "Function LoadFields(ByVal my" & Replace(strTName, " ", "_") & " As Object)"
-			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & "txtHKey.Text() = " & colPrimaryKey.ColumnName
+			strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & "txtHKey.Text() = " & Replace(colPrimaryKey.ColumnName, " ", "_")
 			For Each dcTable In myTable.Columns
 				strTPurrs += vbCrLf + vbTab & vbTab & vbTab & vbTab & vbTab & "txt" & Replace(dcTable.ColumnName, " ", "_") & ".Text = my" & Replace(strTName, " ", "_") & "." & Replace(dcTable.ColumnName, " ", "_")
 			Next
@@ -182,10 +182,10 @@ Partial Public Class CodeGen
 			strTPurrs = strTPurrs & vbCrLf & ""
 			strTPurrs = strTPurrs & vbCrLf & ""
 			strTPurrs = strTPurrs & vbCrLf & vbTab & "        Try"
-			' The generated SQL turns the whole key value into an int and returns the highest one
-			' plus one. For example, keys 7 and 12 give 13. A key that is not numeric makes the
-			' conversion fail in the database, and that error is rethrown below.
-			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "        SQL = ""SELECT max(convert(int,right(" & colPrimaryKey.ColumnName & ",(len(" & colPrimaryKey.ColumnName & "))))) + 1 AS Total FROM [" & strTName & "] """
+			' The generated SQL returns the highest key plus one, in a form that Jet and SQL Server
+			' both run. For example, keys 7 and 12 give 13. A key that is not numeric makes the
+			' addition fail in the database, and that error is rethrown below.
+			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "        SQL = ""SELECT max([" & colPrimaryKey.ColumnName & "]) + 1 AS Total FROM [" & strTName & "] """
 			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "        myTable = myDataLib.GetDataTable(SQL)"
 			' On an empty table MAX returns NULL and NULL + 1 stays NULL, so the DBNull & ""
 			' concatenation returns an empty string, not "1".
@@ -198,7 +198,7 @@ Partial Public Class CodeGen
 			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "    Throw New Exception(""class" & strTName & "::Set" & strTName & "::Error occured."" & ex.message, ex)"
 			strTPurrs = strTPurrs & vbCrLf & ""
 			strTPurrs = strTPurrs & vbCrLf & vbTab & "        Finally"
-			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "    myTable.Dispose()"
+			strTPurrs = strTPurrs & vbCrLf & vbTab & vbTab & "    If Not myTable Is Nothing Then myTable.Dispose()"
 			strTPurrs = strTPurrs & vbCrLf & vbTab & "        End Try"
 			strTPurrs = strTPurrs & vbCrLf & ""
 			strTPurrs = strTPurrs & vbCrLf & "      End Function"

@@ -215,7 +215,7 @@ Partial Public Class CodeGen
                 FileList = FileList & vbCrLf & _
                 "                    RelPath = ""system_msg.aspx"""
                 FileList = FileList & vbCrLf & _
-                "                    BuildAction = ""Compile"""
+                "                    BuildAction = ""Content"""
                 FileList = FileList & vbCrLf & _
                 "                />"
             End If
@@ -516,7 +516,7 @@ Partial Public Class CodeGen
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Content"""
                             FileList = FileList & vbCrLf & _
-                            "                    BuildAction = ""Compile"""
+                            "                    BuildAction = ""Content"""
                             FileList = FileList & vbCrLf & _
                             "                />"
 
@@ -531,7 +531,7 @@ Partial Public Class CodeGen
                                 FileList = FileList & vbCrLf & _
                                 "                    DependentUpon = """ & Replace(strTable3, " ", "_") & ".aspx"""
                                 FileList = FileList & vbCrLf & _
-                                "                    BuildAction = ""EmbeddedResource"""
+                                "                    BuildAction = ""Compile"""
                                 FileList = FileList & vbCrLf & _
                                 "                />"
                             End If
@@ -600,7 +600,7 @@ Partial Public Class CodeGen
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Content"""
                             FileList = FileList & vbCrLf & _
-                            "                    BuildAction = ""Compile"""
+                            "                    BuildAction = ""Content"""
                             FileList = FileList & vbCrLf & _
                             "                />"
 
@@ -613,7 +613,7 @@ Partial Public Class CodeGen
                                 FileList = FileList & vbCrLf & _
                                 "                    DependentUpon = """ & Replace(strTable3, " ", "_") & "_list.aspx"""
                                 FileList = FileList & vbCrLf & _
-                                "                    BuildAction = ""EmbeddedResource"""
+                                "                    BuildAction = ""Compile"""
                                 FileList = FileList & vbCrLf & _
                                 "                />"
                             End If
@@ -705,7 +705,7 @@ Partial Public Class CodeGen
         Finally
             ' This runs on success and on failure alike. strTableList may be empty or partial, and
             ' strOutputPath may already carry the appended separator.
-            SetUsage(strTableList, strProjectName, strOutputPath, lstResult.ToString, "server=" & strServerName & ";initial catalog=" & strCatalog & ";user id=" & strUID & ";password=" & strPassword & ";")
+            SetUsage(strTableList, strProjectName, strOutputPath, Join(New ArrayList(lstResult.Items).ToArray(), vbCrLf), "server=" & strServerName & ";initial catalog=" & strCatalog & ";user id=" & strUID & ";password=" & strPassword & ";")
         End Try
 
 

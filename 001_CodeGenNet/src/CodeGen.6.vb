@@ -286,8 +286,8 @@ Partial Public Class CodeGen
             ' The key column is selected first, followed by the field list from
             ' Get_SQL_ListView_Fields_Exclude_Starting_w_PK. The table name keeps its spaces here
             ' because the square brackets quote it for SQL Server. For example, key "ID" on table
-            ' "Order Details" gives "select ID,<fields> from [Order Details]".
-            GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "            strSQL = ""select " & colPrimaryKey.ColumnName & "," & Get_SQL_ListView_Fields_Exclude_Starting_w_PK(myTable, colPrimaryKey) & " from [" & strTName & "]"""
+            ' "Order Details" gives "select [ID],<fields> from [Order Details]".
+            GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "            strSQL = ""select [" & colPrimaryKey.ColumnName & "]," & Get_SQL_ListView_Fields_Exclude_Starting_w_PK(myTable, colPrimaryKey) & " from [" & strTName & "]"""
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & "            LoadListView(lvw" & Replace(strTName, " ", "_") & ", strSQL, ImageList1, , , , strKeyName)"
             GetWin_UIListVB = GetWin_UIListVB & vbCrLf & ""
             ' This count uses the same bracketed table name as the list query, so both read the

@@ -201,7 +201,7 @@ Partial Public Class CodeGen
                     mystring += vbCrLf + "        'chk" & Replace(col.ColumnName, " ", "_") & ""
                     mystring += vbCrLf + "        '"
                     mystring += vbCrLf + "        Me.chk" & Replace(col.ColumnName, " ", "_") & ".Location = New System.Drawing.Point(" & intxtop & ", " & intytop & ")"
-                    mystring += vbCrLf + "        Me.chk" & Replace(col.ColumnName, " ", "_") & ".Name = ""txt" & Replace(col.ColumnName, " ", "_") & """"
+                    mystring += vbCrLf + "        Me.chk" & Replace(col.ColumnName, " ", "_") & ".Name = ""chk" & Replace(col.ColumnName, " ", "_") & """"
                     mystring += vbCrLf + "        Me.chk" & Replace(col.ColumnName, " ", "_") & ".Size = New System.Drawing.Size(132, 16)"
                     ' TabIndex follows column order, counted from 0. These controls sit inside
                     ' GroupBox1, so their indexes do not compete with the button indexes on
@@ -318,7 +318,7 @@ Partial Public Class CodeGen
             ' The listed key types produce a String KeyValue, and every other type produces Long.
             ' The same test is repeated for the Set signature, so change both places together or
             ' Get and Set will disagree on type.
-            If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or colPrimaryKey.DataType.Name = "Guid" Or col.DataType.Name = "Char" Or colPrimaryKey.DataType.Name = "datetime" Or colPrimaryKey.DataType.Name = "Date/Time" Or colPrimaryKey.DataType.Name = "Date" Or colPrimaryKey.DataType.Name = "Time" Or colPrimaryKey.DataType.Name = "Datetime" Then
+            If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or colPrimaryKey.DataType.Name = "Guid" Or colPrimaryKey.DataType.Name = "Char" Or colPrimaryKey.DataType.Name = "datetime" Or colPrimaryKey.DataType.Name = "Date/Time" Or colPrimaryKey.DataType.Name = "Date" Or colPrimaryKey.DataType.Name = "Time" Or colPrimaryKey.DataType.Name = "Datetime" Then
                 mystring += vbCrLf + "    Public Property KeyValue() As String"
             Else
                 mystring += vbCrLf + "    Public Property KeyValue() As Long"
@@ -329,7 +329,7 @@ Partial Public Class CodeGen
             mystring += vbCrLf + "        Get"
             mystring += vbCrLf + "            KeyValue = strKeyValue"
             mystring += vbCrLf + "        End Get"
-            If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or colPrimaryKey.DataType.Name = "Guid" Or col.DataType.Name = "Char" Or colPrimaryKey.DataType.Name = "datetime" Or colPrimaryKey.DataType.Name = "Date/Time" Or colPrimaryKey.DataType.Name = "Date" Or colPrimaryKey.DataType.Name = "Time" Or colPrimaryKey.DataType.Name = "Datetime" Then
+            If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or colPrimaryKey.DataType.Name = "Guid" Or colPrimaryKey.DataType.Name = "Char" Or colPrimaryKey.DataType.Name = "datetime" Or colPrimaryKey.DataType.Name = "Date/Time" Or colPrimaryKey.DataType.Name = "Date" Or colPrimaryKey.DataType.Name = "Time" Or colPrimaryKey.DataType.Name = "Datetime" Then
                 mystring += vbCrLf + "        Set(ByVal Value As String)"
             Else
                 mystring += vbCrLf + "        Set(ByVal Value As Long)"
@@ -338,7 +338,7 @@ Partial Public Class CodeGen
             ' loads that record, so the form always shows the row for the latest key.
             mystring += vbCrLf + "            strKeyValue = Value"
             mystring += vbCrLf + "            my" & Replace(strTName, " ", "_") & " = New cls" & Replace(strTName, " ", "_") & "()"
-            mystring += vbCrLf + "            my" & Replace(strTName, " ", "_") & "." & colPrimaryKey.ColumnName & " = strKeyValue"
+            mystring += vbCrLf + "            my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_") & " = strKeyValue"
             mystring += vbCrLf + "            my" & Replace(strTName, " ", "_") & ".GetRecord()"
             mystring += vbCrLf + "        End Set"
             mystring += vbCrLf + "    End Property"
@@ -368,8 +368,8 @@ Partial Public Class CodeGen
             mystring += vbCrLf + ""
 
             ' Binding kinds are chosen by type. String, Guid, Char and DateTime bind as "text",
-            ' money and currency bind as "money", and every other non-binary, non-Boolean type
-            ' binds as "long".
+            ' money, currency, Decimal, Double and Single bind as "money", and every other
+            ' non-binary, non-Boolean type binds as "long".
             For Each col In myTable.Columns
                 If col.DataType.Name = "Boolean" Or col.DataType.Name = "Bit" Then
                     mystring += vbCrLf + "            SetFieldBindings(chk" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""boolean"")"
@@ -378,11 +378,10 @@ Partial Public Class CodeGen
                     Else
                         If col.DataType.Name = "String" Or col.DataType.Name = "Guid" Or col.DataType.Name = "Char" Or col.DataType.Name = "DateTime" Then
                             mystring += vbCrLf + "            SetFieldBindings(txt" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""text"")"
-                        ElseIf col.DataType.Name = "money" Or col.DataType.Name = "currency" Then
+                        ElseIf col.DataType.Name = "money" Or col.DataType.Name = "currency" Or col.DataType.Name = "Decimal" Then
                             mystring += vbCrLf + "            SetFieldBindings(txt" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""money"")"
-                        ElseIf col.DataType.Name = "Double" Then
+                        ElseIf col.DataType.Name = "Double" Or col.DataType.Name = "Single" Then
                             mystring += vbCrLf + "            SetFieldBindings(txt" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""money"")"
-                            mystring += vbCrLf + "            SetFieldBindings(txt" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""boolean"")"
                         Else
                             mystring += vbCrLf + "            SetFieldBindings(txt" & Replace(col.ColumnName, " ", "_") & ", my" & Replace(strTName, " ", "_") & ", """ & Replace(col.ColumnName, " ", "_") & """, """ & Replace(col.ColumnName, " ", "_") & """, ""long"")"
                         End If
@@ -459,11 +458,14 @@ Partial Public Class CodeGen
             ' entity object. Without it, the last field typed before pressing Save may not be
             ' included.
             mystring += vbCrLf + "            Me.BindingContext(my" & Replace(strTName, " ", "_") & ").EndCurrentEdit()"
-            ' Save updates when KeyValue has a length and inserts otherwise.
-            mystring += vbCrLf + "            If Len(Me.KeyValue) > 0 Then"
+            ' Save updates when a key is set and inserts otherwise. The insert's key is then kept,
+            ' and shown in the key box, so the next save updates that record.
+            mystring += vbCrLf + "            If Len(strKeyValue) > 0 Then"
             mystring += vbCrLf + "                  my" & Replace(strTName, " ", "_") & ".UpdateRecord()"
             mystring += vbCrLf + "            else"
             mystring += vbCrLf + "                  my" & Replace(strTName, " ", "_") & ".InsertRecord()"
+            mystring += vbCrLf + "                  strKeyValue = my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_")
+            mystring += vbCrLf + "                  txt" & Replace(colPrimaryKey.ColumnName, " ", "_") & ".Text = strKeyValue"
             mystring += vbCrLf + "            end if"
             mystring += vbCrLf + ""
             mystring += vbCrLf + "        Catch ex As Exception"

@@ -192,9 +192,8 @@ Partial Public Class CodeGen
             strTemp += vbCrLf & "    <value>8, 8</value>"
             strTemp += vbCrLf & "  </data>"
             strTemp += vbCrLf & "  <data name=""$this.Name"">"
-            ' The value is written with surrounding double-quote characters. The table name gets
-            ' the same space-to-underscore rule as the columns.
-            strTemp += vbCrLf & "    <value>""" & Replace(strTName, " ", "_") & """</value>"
+            ' The table name gets the same space-to-underscore rule as the columns.
+            strTemp += vbCrLf & "    <value>" & Replace(strTName, " ", "_") & "</value>"
             strTemp += vbCrLf & "  </data>"
             strTemp += vbCrLf & "</root>"
 
@@ -243,11 +242,10 @@ Partial Public Class CodeGen
             strTemp += vbCrLf & " Public Class DataLib"
             strTemp += vbCrLf & "  "
             strTemp += vbCrLf & "  Public RunTimePath as string "
-            ' strRunTime_Conn is placed verbatim between double quotes in the generated source, so
-            ' it must not contain a double-quote character or the generated class will not
-            ' compile. It may contain the [#ACCESS_DB_DIR#] token, which ConnectionString replaces
-            ' at run time.
-            strTemp += vbCrLf & "  Private RunTimeConn as string = """ & strRunTime_Conn & """"
+            ' strRunTime_Conn is placed between double quotes in the generated source, with any
+            ' double quote in it doubled. It may contain the [#ACCESS_DB_DIR#] token, which
+            ' ConnectionString replaces at run time.
+            strTemp += vbCrLf & "  Private RunTimeConn as string = """ & Replace(strRunTime_Conn, """", """""") & """"
             strTemp += vbCrLf & "  "
             ' The generated code compares DBType with DB_ACCESS, and any other value, including an
             ' empty one, selects the SqlClient classes. The token here must match the one used in
@@ -390,8 +388,9 @@ Partial Public Class CodeGen
             strTemp += vbCrLf & "              " & vbTab & "myDA = New SqlDataAdapter(strSQL, ConnectionString)"
             strTemp += vbCrLf & "              End If"
             strTemp += vbCrLf & "              myDA.MissingSchemaAction = MissingSchemaAction.AddWithKey"
-            ' Fill(DataSet) puts the rows into a table named Table in callerDataset, adding to it
-            ' if a table by that name already exists. The caller gets True or an exception.
+            ' The mapping puts the rows into the table that the caller names in callerDataset, adding
+            ' to it if a table by that name already exists. The caller gets True or an exception.
+            strTemp += vbCrLf & "              myDA.TableMappings.Add(""Table"", strDatasetName)"
             strTemp += vbCrLf & "              myDA.Fill(callerDataset)"
             strTemp += vbCrLf & "              Return True"
             strTemp += vbCrLf & " "
@@ -431,9 +430,6 @@ Partial Public Class CodeGen
             strTemp += vbCrLf & "          If Not DidPreviouslyConnect Then CheckConnection()"
             strTemp += vbCrLf & "          GetSQLCommand = _mainConnection.CreateCommand()"
             strTemp += vbCrLf & "          GetSQLCommand.CommandText = strSQL"
-            ' The statement is executed here once before the command is returned, so executing the
-            ' returned command runs it a second time.
-            strTemp += vbCrLf & "          GetSQLCommand.ExecuteNonQuery()"
             strTemp += vbCrLf & " "
             strTemp += vbCrLf & "         Catch ex As Exception"
             strTemp += vbCrLf & "             ' // some error occured. Bubble it to caller and encapsulate Exception object"

@@ -110,7 +110,7 @@ Partial Public Class CodeGen
             myReturnStr = myReturnStr & vbCrLf & "                    '"
             myReturnStr = myReturnStr & vbCrLf & "                    '   Set Business Object's record ID and retrieve existing record data"
             myReturnStr = myReturnStr & vbCrLf & "                    '"
-            myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & colPrimaryKey.ColumnName & " = txtKeyValue.Text"
+            myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_") & " = txtKeyValue.Text"
             myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & ".GetRecord"
             myReturnStr = myReturnStr & vbCrLf & "    "
             myReturnStr = myReturnStr & vbCrLf & "                    txtCODEGen_Status.Text = ""Record reference: "" & txtKeyValue.Text"
@@ -145,16 +145,20 @@ Partial Public Class CodeGen
             myReturnStr = myReturnStr & vbCrLf & "            try"
             myReturnStr = myReturnStr & vbCrLf & "                If Len(txtKeyValue.Text) < 1 Then"
             myReturnStr = myReturnStr & vbCrLf & "                    RetrieveFields()"
-            myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & colPrimaryKey.ColumnName & " = txtKeyValue.Text"
+            ' A typed key comes from its box; an AutoNumber key is set by the insert. The page then
+            ' keeps the inserted record's key, so the next save updates it.
+            If Not colPrimaryKey.AutoIncrement Then
+                myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_") & " = txt" & Replace(colPrimaryKey.ColumnName, " ", "_") & ".Text"
+            End If
             myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & ".InsertRecord()"
-            myReturnStr = myReturnStr & vbCrLf & "                    txtKeyValue.Text = txt" & colPrimaryKey.ColumnName & ".text"
+            myReturnStr = myReturnStr & vbCrLf & "                    txtKeyValue.Text = my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_")
             myReturnStr = myReturnStr & vbCrLf & "                    txtCODEGen_Status.Text = ""Record inserted successfully."""
             myReturnStr = myReturnStr & vbCrLf & "                Else"
             myReturnStr = myReturnStr & vbCrLf & "                    '"
             myReturnStr = myReturnStr & vbCrLf & "                    '   Retrieve the fields from the screen and save data"
             myReturnStr = myReturnStr & vbCrLf & "                    '"
             myReturnStr = myReturnStr & vbCrLf & "                    RetrieveFields() "
-            myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & colPrimaryKey.ColumnName & " = txtKeyValue.Text"
+            myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_") & " = txtKeyValue.Text"
             myReturnStr = myReturnStr & vbCrLf & "                    my" & Replace(strTName, " ", "_") & ".UpdateRecord()"
             myReturnStr = myReturnStr & vbCrLf & "                    txtCODEGen_Status.Text = ""Record updated successfully."""
             myReturnStr = myReturnStr & vbCrLf & "                End If"
@@ -231,7 +235,7 @@ Partial Public Class CodeGen
             myReturnStr = myReturnStr & vbCrLf & "            '"
             myReturnStr = myReturnStr & vbCrLf & "            '   Delete the existing record by calling the Object's delete method!"
             myReturnStr = myReturnStr & vbCrLf & "            '"
-            myReturnStr = myReturnStr & vbCrLf & "            my" & Replace(strTName, " ", "_") & "." & colPrimaryKey.ColumnName & " = txtKeyValue.Text"
+            myReturnStr = myReturnStr & vbCrLf & "            my" & Replace(strTName, " ", "_") & "." & Replace(colPrimaryKey.ColumnName, " ", "_") & " = txtKeyValue.Text"
             myReturnStr = myReturnStr & vbCrLf & "            my" & Replace(strTName, " ", "_") & ".DeleteRecord()"
             myReturnStr = myReturnStr & vbCrLf & "            '"
             myReturnStr = myReturnStr & vbCrLf & "            '  Redirect to List page"

@@ -202,7 +202,7 @@ Public Partial Class CodeGen
             ' loop through the columns and build the insert
             For Each myColumn In myTable.Columns
                 If Not myColumn.AutoIncrement Then
-                    strText = strText & vbCrLf & "            SQL = SQL & """ & myColumn.ColumnName & ","""
+                    strText = strText & vbCrLf & "            SQL = SQL & ""[" & myColumn.ColumnName & "],"""
                 End If
             Next
             '
@@ -241,6 +241,12 @@ Public Partial Class CodeGen
             ' close out the sql string
             strText = Mid(strText, 1, Len(strText) - 2) & """"
             strText = strText & vbCrLf & "	        myDataLib.ExecuteSQL(SQL)"
+            ' The AutoNumber key that the insert got, read on the same connection
+            For Each myColumn In myTable.Columns
+                If myColumn.AutoIncrement Then
+                    strText = strText & vbCrLf & "	        " & Replace(myColumn.ColumnName, " ", "_") & " = myDataLib.GetSQLCommand(""SELECT @@IDENTITY"").ExecuteScalar()"
+                End If
+            Next
             strText = strText & vbCrLf & "	        Catch ex As Exception"
             strText = strText & vbCrLf & "		    Throw New Exception(""class" & strTName & "::InsertRecord::Error occured."" & ex.message, ex)"
             strText = strText & vbCrLf & "	    End Try"
@@ -293,8 +299,8 @@ Public Partial Class CodeGen
             ' loop through the columns and build the update
             For Each myColumn In myTable.Columns
                 If myColumn.DataType.Name = "Boolean" Or myColumn.DataType.Name = "Bit" Then
-                    strText = strText & vbCrLf & "            SQL = SQL & """ & myColumn.ColumnName & _
-                    " = "" & cint(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""  ,"""
+                    strText = strText & vbCrLf & "            SQL = SQL & ""[" & myColumn.ColumnName & _
+                    "] = "" & cint(m_" & Replace(myColumn.ColumnName, " ", "_") & ") & ""  ,"""
                 Else
                     If myColumn.ColumnName <> "creationdate" And _
                             Not (myColumn.AutoIncrement) And _
@@ -310,28 +316,29 @@ Public Partial Class CodeGen
                                 myColumn.DataType.Name = "Time" Or _
                                 myColumn.DataType.Name = "Datetime" Then
                             If myColumn.ColumnName = "lastupdated" Then
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & _
-                                        myColumn.ColumnName & " = " & varNow & ","""
+                                strText = strText & vbCrLf & "        SQL = SQL & ""[" & _
+                                        myColumn.ColumnName & "] = " & varNow & ","""
                             ElseIf myColumn.ColumnName = "password" Then
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & myColumn.ColumnName & _
-                                        " = '"" & QuareRixEncrypt(FixSQL(m_" & _
+                                strText = strText & vbCrLf & "        SQL = SQL & ""[" & myColumn.ColumnName & _
+                                        "] = '"" & QuareRixEncrypt(FixSQL(m_" & _
                                         Replace(myColumn.ColumnName, " ", "_") & _
                                         ")) & ""',"""
                             ElseIf myColumn.DataType.Name = "datetime" Or myColumn.DataType.Name = "Date/Time" Or _
                                     myColumn.DataType.Name = "Date" Or myColumn.DataType.Name = "Time" Then
                                 ' An empty date is written as Null
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & myColumn.ColumnName & _
-                                        " = "" & IIf(Len(m_" & Replace(myColumn.ColumnName, " ", "_") & _
+                                strText = strText & vbCrLf & "        SQL = SQL & ""[" & myColumn.ColumnName & _
+                                        "] = "" & IIf(Len(m_" & Replace(myColumn.ColumnName, " ", "_") & _
                                         ") > 0, ""'"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & _
                                         ") & ""'"", ""Null"") & "","""
                             Else
-                                strText = strText & vbCrLf & "        SQL = SQL & """ & myColumn.ColumnName & _
-                                        " = '"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & _
+                                strText = strText & vbCrLf & "        SQL = SQL & ""[" & myColumn.ColumnName & _
+                                        "] = '"" & FixSQL(m_" & Replace(myColumn.ColumnName, " ", "_") & _
                                         ") & ""',"""
                             End If
                         Else
-                            strText = strText & vbCrLf & "            SQL = SQL & """ & myColumn.ColumnName & _
-                                    " = "" & m_" & Replace(myColumn.ColumnName, " ", "_") & " & ""  ,"""
+                            ' Numbers are written with a period as the decimal separator, whatever the culture
+                            strText = strText & vbCrLf & "            SQL = SQL & ""[" & myColumn.ColumnName & _
+                                    "] = "" & m_" & Replace(myColumn.ColumnName, " ", "_") & ".ToString(System.Globalization.CultureInfo.InvariantCulture) & ""  ,"""
                         End If
                     End If
                 End If
@@ -341,18 +348,18 @@ Public Partial Class CodeGen
             If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or _
                     colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or _
                     colPrimaryKey.DataType.Name = "Guid" Or _
-                    myColumn.DataType.Name = "Char" Or _
+                    colPrimaryKey.DataType.Name = "Char" Or _
                     colPrimaryKey.DataType.Name = "datetime" Or _
                     colPrimaryKey.DataType.Name = "Date/Time" Or _
                     colPrimaryKey.DataType.Name = "Date" Or _
                     colPrimaryKey.DataType.Name = "Time" Or _
                     colPrimaryKey.DataType.Name = "Datetime" Then
-                strText = strText & vbCrLf & "        SQL = SQL & "" WHERE " & _
-                        colPrimaryKey.ColumnName & " = '"" & " & colPrimaryKey.ColumnName & _
-                        " & ""'"""
+                strText = strText & vbCrLf & "        SQL = SQL & "" WHERE [" & _
+                        colPrimaryKey.ColumnName & "] = '"" & FixSQL(" & Replace(colPrimaryKey.ColumnName, " ", "_") & _
+                        ") & ""'"""
             Else
-                strText = strText & vbCrLf & "        SQL = SQL & "" WHERE " & _
-                        colPrimaryKey.ColumnName & " = "" & " & colPrimaryKey.ColumnName & _
+                strText = strText & vbCrLf & "        SQL = SQL & "" WHERE [" & _
+                        colPrimaryKey.ColumnName & "] = "" & " & Replace(colPrimaryKey.ColumnName, " ", "_") & _
                         " & """""
             End If
             ' run the sql statement
@@ -376,16 +383,16 @@ Public Partial Class CodeGen
             If colPrimaryKey.DataType.Name = "String" Or colPrimaryKey.DataType.Name = "Text" Or _
                     colPrimaryKey.DataType.Name = "Memo" Or colPrimaryKey.DataType.Name = "HyperLink" Or _
                     colPrimaryKey.DataType.Name = "Guid" Or _
-                    myColumn.DataType.Name = "Char" Or _
+                    colPrimaryKey.DataType.Name = "Char" Or _
                     colPrimaryKey.DataType.Name = "datetime" Or _
                     colPrimaryKey.DataType.Name = "Date/Time" Or _
                     colPrimaryKey.DataType.Name = "Date" Or _
                     colPrimaryKey.DataType.Name = "Time" Or _
                     colPrimaryKey.DataType.Name = "Datetime" Then
 
-                strText = strText & vbCrLf & "		SQL = SQL & "" WHERE  " & colPrimaryKey.ColumnName & " = '"" & m_" & colPrimaryKey.ColumnName & " & ""'"""
+                strText = strText & vbCrLf & "		SQL = SQL & "" WHERE  [" & colPrimaryKey.ColumnName & "] = '"" & FixSQL(m_" & Replace(colPrimaryKey.ColumnName, " ", "_") & ") & ""'"""
             Else
-                strText = strText & vbCrLf & "		SQL = SQL & "" WHERE  " & colPrimaryKey.ColumnName & " = "" & m_" & colPrimaryKey.ColumnName & " & """""
+                strText = strText & vbCrLf & "		SQL = SQL & "" WHERE  [" & colPrimaryKey.ColumnName & "] = "" & m_" & Replace(colPrimaryKey.ColumnName, " ", "_") & " & """""
             End If
             strText = strText & vbCrLf & "		myDataLib.ExecuteSQL(SQL)"
             strText = strText & vbCrLf & "	Catch ex As Exception"

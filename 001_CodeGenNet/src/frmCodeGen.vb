@@ -223,9 +223,10 @@ Public Class frmCodeGen
                         ActiveWizardView(2)
                         Exit Sub
                     End If
-                    ' optFull starts checked and is disabled for ASP.NET targets, so this test
-                    ' applies to its last state.
-                    If optFull.Checked = False Then
+                    ' optFull starts checked and is disabled for ASP.NET targets. Checked asks for the
+                    ' full project and unchecked for stand-alone files; only an indeterminate box
+                    ' specifies neither.
+                    If optFull.CheckState = CheckState.Indeterminate Then
                         MsgBox("The Project or Stand-alone option was not specified!", MsgBoxStyle.Exclamation)
                         ActiveWizardView(2)
                         Exit Sub
@@ -356,7 +357,8 @@ Public Class frmCodeGen
                     SaveSetting(Application.ProductName, "settings", "dbtype", cboDBType.SelectedIndex)
                     SaveSetting(Application.ProductName, "settings", "server_name", txtServerName.Text)
                     SaveSetting(Application.ProductName, "settings", "uid", txtUID.Text)
-                    SaveSetting(Application.ProductName, "settings", "pwd", txtPassword.Text)
+                    ' Passwords are not kept: each is saved empty, which also clears one kept before.
+                    SaveSetting(Application.ProductName, "settings", "pwd", "")
                     If cboCatalog.SelectedIndex >= 0 Then
                         SaveSetting(Application.ProductName, "settings", "catalog", cboCatalog.SelectedItem)
                     End If
@@ -365,7 +367,7 @@ Public Class frmCodeGen
                     SaveSetting(Application.ProductName, "settings", "ais", chkIntegrated.Checked)
                     SaveSetting(Application.ProductName, "settings", "db_filename", txtDBFilename.Text)
                     SaveSetting(Application.ProductName, "settings", "uida", txtAUserID.Text)
-                    SaveSetting(Application.ProductName, "settings", "pwda", txtAPassword.Text)
+                    SaveSetting(Application.ProductName, "settings", "pwda", "")
                     SaveSetting(Application.ProductName, "settings", "ais", chkIntegratedA.Checked)
                     ' The closing message depends on database type and target. Exactly one branch
                     ' matches, since the type list holds only these two entries.
