@@ -46,7 +46,7 @@ Public Class DataLib
 	Public IntegratedSecurity As Boolean
 	Protected DidPreviouslyConnect As Boolean = False
 
-    Private _mainConnection As IDBConnection
+    Private _mainConnection As IDbConnection
 
     Public ReadOnly Property ConnectionString() As String
         Get
