@@ -5,11 +5,10 @@ Option Explicit On
 Imports System.Data.SqlClient
 Imports System.Data.Oledb
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports vbAccelerator.Components.DataGrid
 Imports System.CodeDom
 Imports System.CodeDom.Compiler
 Imports Microsoft.CSharp
-Imports CodeGen.CodeGenDataLib
+Imports CodeGenDataLib
 
 Partial Public Class CodeGen
 

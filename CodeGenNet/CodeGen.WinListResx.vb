@@ -12,7 +12,7 @@ Imports System.Data.SqlClient
 
 Imports System.ComponentModel
 
-Imports CODEGENDATALib
+Imports CodeGenDataLib
 
 #End Region
 
