@@ -1,6 +1,5 @@
 Option Compare Text
 Imports System.Data
-Imports CodeGen.Components
 Imports System.Runtime.CompilerServices
 Partial Public Class CodeGen
  
@@ -102,7 +101,6 @@ Partial Public Class CodeGen
                     End If
                 End If
             Next
-            Dim intRightControlCount As Integer
             Dim strControltogetcomma As String
             ' Builds the comma-separated control list for GroupBox1.Controls.AddRange. Each label
             ' comes before its field, for example
