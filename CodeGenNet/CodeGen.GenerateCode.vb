@@ -71,8 +71,8 @@ Partial Public Class CodeGen
             Dim dt As DataTable
             Dim strSQL As String
 
-            Dim strProTXTFiles As String
-            Dim strTable3 As String
+            Dim strMDI_Resx_Items As String
+            Dim strTable As String
             Dim strTemp As String
 
             Dim AssemblyInfo As String
@@ -94,9 +94,9 @@ Partial Public Class CodeGen
             Dim WebListASPX As String
 
             Dim WinMDIMainMenuItem As String
-            Dim WinMDIMainMenuClick As String
-            Dim WinMDIMainDeclare As String
             Dim WinMDIMainInitialize As String
+            Dim WinMDIMainDeclare As String
+            Dim WinMDIMainMenuClick As String
             Dim WinMDIAddMenuitem As String
             Dim LoopID As Object
             Dim strBusinessObjectCode As String
@@ -159,11 +159,11 @@ Partial Public Class CodeGen
             If (boolDAL And boolWin) Then
                 txtStatus.Text = "Generating Database Library...."
                 Application.DoEvents()
-                ' The table loop has not run yet, so dt and strTable3 are still Nothing when
+                ' The table loop has not run yet, so dt and strTable are still Nothing when
                 ' passed here. The library is generated once, not per table. The final argument is
                 ' fixed at False.
                 DataLibVB = GetDataLib_Code(dt, _
-                                            strTable3, _
+                                            strTable, _
                                             boolConfigFile, _
                                             strServerName, _
                                             strCatalog, _
@@ -258,12 +258,12 @@ Partial Public Class CodeGen
                 ' and CheckLicense returns True.
                 If Len(cboTables.CheckedItems(LoopID)) > 0 And CheckLicense("", cboTables.CheckedItems(LoopID), "") Then
                     Try
-                        strTable3 = cboTables.CheckedItems(LoopID)
+                        strTable = cboTables.CheckedItems(LoopID)
                         ' Only one row is fetched because the generators need only the column
                         ' schema in dt. Doubling "]" keeps a bracketed name intact, so a table
                         ' named Order]s is queried as [Order]]s]. The query uses the name as
                         ' checked, before the trim below.
-                        strSQL = "SELECT TOP 1 * FROM [" & Replace(strTable3, "]", "]]") & "]"
+                        strSQL = "SELECT TOP 1 * FROM [" & Replace(strTable, "]", "]]") & "]"
                         dt = myData.GetDataTable(strSQL)
 
                         ' The key is found from the fetched schema. It is passed to the update,
@@ -275,57 +275,57 @@ Partial Public Class CodeGen
                         ' clsOrder_Details.vb, Order_DetailsList.vb and menu item myOrder_Details.
                         ' Two tables whose names differ only by a space versus an underscore map
                         ' to the same files.
-                        strTable3 = strTable3.Trim()
+                        strTable = strTable.Trim()
 
 
                         ' This marks the generated menu field myTable as Assembly (Friend) in the
                         ' MDI form's resource file. The type string is fixed and does not change
                         ' per table.
-                        strProTXTFiles = strProTXTFiles + vbCrLf & _
-                        "<data name=" & """my" & Replace(strTable3, " ", "_") & ".Modifiers""" & " type=""System.CodeDom.MemberAttributes, System, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"">"
-                        strProTXTFiles = strProTXTFiles + vbCrLf & "   <value>Assembly</value>"
-                        strProTXTFiles = strProTXTFiles + vbCrLf & "  </data>"
+                        strMDI_Resx_Items = strMDI_Resx_Items + vbCrLf & _
+                        "<data name=" & """my" & Replace(strTable, " ", "_") & ".Modifiers""" & " type=""System.CodeDom.MemberAttributes, System, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"">"
+                        strMDI_Resx_Items = strMDI_Resx_Items + vbCrLf & "   <value>Assembly</value>"
+                        strMDI_Resx_Items = strMDI_Resx_Items + vbCrLf & "  </data>"
 
 
                         ' The handler name and its Handles clause must use the same underscored
                         ' name as the WithEvents field declared below, or the generated form will
                         ' not compile.
-                        WinMDIMainInitialize = WinMDIMainInitialize + vbCrLf & _
-                        "    Private Sub my" & Replace(strTable3, " ", "_") & "_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles my" & Replace(strTable3, " ", "_") & ".Click" & _
-                        vbCrLf & "        Dim myForm As New " & Replace(strTable3, " ", "_") & "List()" & _
+                        WinMDIMainMenuClick = WinMDIMainMenuClick + vbCrLf & _
+                        "    Private Sub my" & Replace(strTable, " ", "_") & "_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles my" & Replace(strTable, " ", "_") & ".Click" & _
+                        vbCrLf & "        Dim myForm As New " & Replace(strTable, " ", "_") & "List()" & _
                         vbCrLf & "        myForm.MdiParent = Me" & _
                         vbCrLf & "        myForm.Show()" & _
                         vbCrLf & "    End Sub"
 
-                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "'" & vbCrLf & "'my" & Replace(strTable3, " ", "_") & vbCrLf & "'"
+                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "'" & vbCrLf & "'my" & Replace(strTable, " ", "_") & vbCrLf & "'"
                         ' LoopID is the position among all checked items. Skipped or failed items
                         ' therefore leave gaps in the generated menu indexes.
-                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "        Me.my" & Replace(strTable3, " ", "_") & ".Index = " & LoopID
-                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "        Me.my" & Replace(strTable3, " ", "_") & ".Text = """ & Replace(strTable3, " ", "_") & """"
+                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "        Me.my" & Replace(strTable, " ", "_") & ".Index = " & LoopID
+                        WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "        Me.my" & Replace(strTable, " ", "_") & ".Text = """ & Replace(strTable, " ", "_") & """"
                         WinMDIAddMenuitem = WinMDIAddMenuitem + vbCrLf & "'"
 
-                        WinMDIMainMenuItem = WinMDIMainMenuItem & vbCrLf & "Friend WithEvents my" & Replace(strTable3, " ", "_") & " As System.Windows.Forms.MenuItem"
-                        WinMDIMainMenuClick = WinMDIMainMenuClick & vbCrLf & "Me.my" & Replace(strTable3, " ", "_") & " = New System.Windows.Forms.MenuItem()"
+                        WinMDIMainMenuItem = WinMDIMainMenuItem & vbCrLf & "Friend WithEvents my" & Replace(strTable, " ", "_") & " As System.Windows.Forms.MenuItem"
+                        WinMDIMainInitialize = WinMDIMainInitialize & vbCrLf & "Me.my" & Replace(strTable, " ", "_") & " = New System.Windows.Forms.MenuItem()"
                         ' Every name is followed by a comma, including the last one.
-                        WinMDIMainDeclare = WinMDIMainDeclare & "Me.my" & Replace(strTable3, " ", "_") & ","
+                        WinMDIMainDeclare = WinMDIMainDeclare & "Me.my" & Replace(strTable, " ", "_") & ","
 
                         ' Business objects, like every Windows artefact, are produced only when
                         ' boolWin is also set. Web output depends on boolWeb alone.
                         If (boolBusinessObjects And boolWin) Then
 
-                            txtStatus.Text = "Generating Business Object for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating Business Object for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
 
                             strBusinessObjectCode = "Imports System.Text' For ASCII Encoding " & vbCrLf & _
                             "Imports System.Security.Cryptography ' For SHA1 " & vbCrLf & _
-                            "Public Class cls" & Replace(strTable3, " ", "_") & _
+                            "Public Class cls" & Replace(strTable, " ", "_") & _
                             vbCrLf & Get_Module_Comment_Header(strProjectName, "Business Objects") & _
-                            vbCrLf & GetMembers(dt, strTable3, True) & _
+                            vbCrLf & GetMembers(dt, strTable, True) & _
                             vbCrLf & vbCrLf & GetSecurity_Functions() & _
-                            vbCrLf & vbCrLf & GetTheInsert(dt, strTable3, DBType) & _
-                            vbCrLf & vbCrLf & GetTheUpdate(dt, strTable3, TableKey, DBType) & _
-                            vbCrLf & vbCrLf & GetRecord(dt, strTable3, TableKey, DBType) & _
-                            vbCrLf & vbCrLf & GetEntityID(dt, strTable3, TableKey) & _
+                            vbCrLf & vbCrLf & GetTheInsert(dt, strTable, DBType) & _
+                            vbCrLf & vbCrLf & GetTheUpdate(dt, strTable, TableKey, DBType) & _
+                            vbCrLf & vbCrLf & GetRecord(dt, strTable, TableKey, DBType) & _
+                            vbCrLf & vbCrLf & GetEntityID(dt, strTable, TableKey) & _
                             vbCrLf & "End Class"
 
                             ' Each generated artefact is also appended to strTemp along with being
@@ -334,13 +334,13 @@ Partial Public Class CodeGen
 
                             ''''' WRITE DB BO CODE ''''''
 
-                            WriteToFile(strBusinessObjectCode, strOutputPath, "cls" & Replace(strTable3, " ", "_") & ".vb", _
+                            WriteToFile(strBusinessObjectCode, strOutputPath, "cls" & Replace(strTable, " ", "_") & ".vb", _
                                         boolPrefix, strProjectName, lstResult)
 
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & "cls" & Replace(strTable3, " ", "_") & ".vb"""
+                            "                    RelPath = """ & "cls" & Replace(strTable, " ", "_") & ".vb"""
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Code"""
                             FileList = FileList & vbCrLf & _
@@ -355,17 +355,17 @@ Partial Public Class CodeGen
                         If (boolMaster And boolWin) Then
 
                             ''''' WIN LISTVIEW CODE ''''''
-                            txtStatus.Text = "Generating Resource File for form " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating Resource File for form " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
-                            ResourceFile = GetWin_ListRSX(dt, Replace(strTable3, " ", "_"))
+                            ResourceFile = GetWin_ListRSX(dt, Replace(strTable, " ", "_"))
                             strTemp = strTemp + vbCrLf + vbCrLf & ResourceFile
 
-                            WriteToFile(ResourceFile, strOutputPath, Replace(strTable3, " ", "_") & "List.resx", boolPrefix, strProjectName, lstResult)
+                            WriteToFile(ResourceFile, strOutputPath, Replace(strTable, " ", "_") & "List.resx", boolPrefix, strProjectName, lstResult)
 
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & "List.vb"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & "List.vb"""
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Code"""
                             FileList = FileList & vbCrLf & _
@@ -376,50 +376,50 @@ Partial Public Class CodeGen
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & "List.resx"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & "List.resx"""
                             FileList = FileList & vbCrLf & _
-                            "                    DependentUpon = """ & Replace(strTable3, " ", "_") & "List.vb"""
+                            "                    DependentUpon = """ & Replace(strTable, " ", "_") & "List.vb"""
                             FileList = FileList & vbCrLf & _
                             "                    BuildAction = ""EmbeddedResource"""
                             FileList = FileList & vbCrLf & _
                             "                />"
 
-                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
 
-                            WinUIFormListVB = GetWin_UIListVB(dt, strTable3, boolCommonBas, TableKey)
+                            WinUIFormListVB = GetWin_UIListVB(dt, strTable, boolCommonBas, TableKey)
 
 
                             strTemp = strTemp + vbCrLf + vbCrLf & WinUIFormListVB
                             ''''' WRITE DB List FORM CODE ''''''
 
-                            WriteToFile(WinUIFormListVB, strOutputPath, Replace(strTable3, " ", "_") & "List.vb", boolPrefix, strProjectName, lstResult)
+                            WriteToFile(WinUIFormListVB, strOutputPath, Replace(strTable, " ", "_") & "List.vb", boolPrefix, strProjectName, lstResult)
 
                         End If
                         ' The detail form writes Table.resx and Table.vb, while the list form
                         ' writes TableList.*. The two name schemes must stay distinct so the files
                         ' do not overwrite each other.
                         If (boolDetail And boolWin) Then
-                            txtStatus.Text = "Generating User Interface Resource File for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating User Interface Resource File for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
-                            WinUIFormDetailResx = GetWin_UIDetail_VB_RESX(dt, strTable3)
+                            WinUIFormDetailResx = GetWin_UIDetail_VB_RESX(dt, strTable)
                             strTemp = strTemp + vbCrLf + vbCrLf & WinUIFormDetailResx
 
                             ''''' WRITE DB Detail FORM CODE ''''''
-                            WriteToFile(WinUIFormDetailResx, strOutputPath, Replace(strTable3, " ", "_") & ".resx", boolPrefix, strProjectName, lstResult)
+                            WriteToFile(WinUIFormDetailResx, strOutputPath, Replace(strTable, " ", "_") & ".resx", boolPrefix, strProjectName, lstResult)
 
-                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
-                            WinUIFormDetailVB = GetWin_UIDetailVB(dt, strTable3, boolCommonBas, strProjectName, TableKey)
+                            WinUIFormDetailVB = GetWin_UIDetailVB(dt, strTable, boolCommonBas, strProjectName, TableKey)
                             strTemp = strTemp + vbCrLf + vbCrLf & WinUIFormDetailVB
                             ''''' WRITE DB Detail FORM CODE ''''''
 
-                            WriteToFile(WinUIFormDetailVB, strOutputPath, Replace(strTable3, " ", "_") & ".vb", boolPrefix, strProjectName, lstResult)
+                            WriteToFile(WinUIFormDetailVB, strOutputPath, Replace(strTable, " ", "_") & ".vb", boolPrefix, strProjectName, lstResult)
 
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & ".vb"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & ".vb"""
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Code"""
                             FileList = FileList & vbCrLf & _
@@ -430,9 +430,9 @@ Partial Public Class CodeGen
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & ".resx"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & ".resx"""
                             FileList = FileList & vbCrLf & _
-                            "                    DependentUpon = """ & Replace(strTable3, " ", "_") & ".vb"""
+                            "                    DependentUpon = """ & Replace(strTable, " ", "_") & ".vb"""
                             FileList = FileList & vbCrLf & _
                             "                    BuildAction = ""EmbeddedResource"""
                             FileList = FileList & vbCrLf & _
@@ -441,7 +441,7 @@ Partial Public Class CodeGen
                         End If
 
                         If (boolDetail And boolWeb) Then
-                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
                             ' When boolWebSeparate is False, one page holds markup and code
                             ' together ("All"). When it is True, the same generator is called
@@ -450,7 +450,7 @@ Partial Public Class CodeGen
                                 'just current form
                                 WebASPX = GetWebUI_ASPX_HTML(dt, _
                                                             TableKey, _
-                                                            strTable3, _
+                                                            strTable, _
                                                             strServerName, _
                                                             strCatalog, _
                                                             strUID, _
@@ -464,13 +464,13 @@ Partial Public Class CodeGen
 
                                 ''''' WRITE DB List FORM CODE ''''''
 
-                                WriteToFile(WebASPX, strOutputPath, Replace(strTable3, " ", "_") & ".aspx", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebASPX, strOutputPath, Replace(strTable, " ", "_") & ".aspx", boolPrefix, strProjectName, lstResult)
 
                             Else
                                 'the html
                                 WebASPX = GetWebUI_ASPX_HTML(dt, _
                                                             TableKey, _
-                                                            strTable3, _
+                                                            strTable, _
                                                             strServerName, _
                                                             strCatalog, _
                                                             strUID, _
@@ -484,13 +484,13 @@ Partial Public Class CodeGen
 
                                 ''''' WRITE DB List FORM CODE ''''''
 
-                                WriteToFile(WebASPX, strOutputPath, Replace(strTable3, " ", "_") & ".aspx", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebASPX, strOutputPath, Replace(strTable, " ", "_") & ".aspx", boolPrefix, strProjectName, lstResult)
 
 
                                 'the code
                                 WebASPX = GetWebUI_ASPX_HTML(dt, _
                                                             TableKey, _
-                                                            strTable3, _
+                                                            strTable, _
                                                             strServerName, _
                                                             strCatalog, _
                                                             strUID, _
@@ -505,14 +505,14 @@ Partial Public Class CodeGen
 
                                 ''''' WRITE DB List FORM CODE ''''''
 
-                                WriteToFile(WebASPX, strOutputPath, Replace(strTable3, " ", "_") & ".aspx.vb", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebASPX, strOutputPath, Replace(strTable, " ", "_") & ".aspx.vb", boolPrefix, strProjectName, lstResult)
                             End If
 
 
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & ".aspx"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & ".aspx"""
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Content"""
                             FileList = FileList & vbCrLf & _
@@ -527,9 +527,9 @@ Partial Public Class CodeGen
                                 FileList = FileList & vbCrLf & _
                                "                <File"
                                 FileList = FileList & vbCrLf & _
-                                "                    RelPath = """ & Replace(strTable3, " ", "_") & ".aspx.vb"""
+                                "                    RelPath = """ & Replace(strTable, " ", "_") & ".aspx.vb"""
                                 FileList = FileList & vbCrLf & _
-                                "                    DependentUpon = """ & Replace(strTable3, " ", "_") & ".aspx"""
+                                "                    DependentUpon = """ & Replace(strTable, " ", "_") & ".aspx"""
                                 FileList = FileList & vbCrLf & _
                                 "                    BuildAction = ""Compile"""
                                 FileList = FileList & vbCrLf & _
@@ -538,7 +538,7 @@ Partial Public Class CodeGen
                         End If
 
                         If (boolMaster And boolWeb) Then
-                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable3, " ", "_") & "...."
+                            txtStatus.Text = "Generating User Interface Form for entity " & Replace(strTable, " ", "_") & "...."
                             Application.DoEvents()
 
                             ' This follows the same one-file or two-file split as the detail page.
@@ -547,7 +547,7 @@ Partial Public Class CodeGen
                                 'just one page
                                 WebListASPX = GetWebUI_List_ASPX_All(dt, _
                                                                                 TableKey, _
-                                                                                strTable3, _
+                                                                                strTable, _
                                                                                 strServerName, _
                                                                                 strCatalog, _
                                                                                 strUID, _
@@ -558,12 +558,12 @@ Partial Public Class CodeGen
                                                                                 strRunTimeConnection)
 
                                 strTemp = strTemp + vbCrLf + vbCrLf & WebListASPX
-                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable3, " ", "_") & "_list.aspx", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable, " ", "_") & "_list.aspx", boolPrefix, strProjectName, lstResult)
                             Else
                                 'the html
                                 WebListASPX = GetWebUI_List_ASPX_All(dt, _
                                                                                 TableKey, _
-                                                                                strTable3, _
+                                                                                strTable, _
                                                                                 strServerName, _
                                                                                 strCatalog, _
                                                                                 strUID, _
@@ -574,11 +574,11 @@ Partial Public Class CodeGen
                                                                                 strRunTimeConnection)
 
                                 strTemp = strTemp + vbCrLf + vbCrLf & WebListASPX
-                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable3, " ", "_") & "_list.aspx", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable, " ", "_") & "_list.aspx", boolPrefix, strProjectName, lstResult)
                                 'the code
                                 WebListASPX = GetWebUI_List_ASPX_All(dt, _
                                                                                 TableKey, _
-                                                                                strTable3, _
+                                                                                strTable, _
                                                                                 strServerName, _
                                                                                 strCatalog, _
                                                                                 strUID, _
@@ -588,7 +588,7 @@ Partial Public Class CodeGen
                                                                                 DBFilename, _
                                                                                 strRunTimeConnection)
                                 strTemp = strTemp + vbCrLf + vbCrLf & WebListASPX
-                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable3, " ", "_") & "_list.aspx.vb", boolPrefix, strProjectName, lstResult)
+                                WriteToFile(WebListASPX, strOutputPath, Replace(strTable, " ", "_") & "_list.aspx.vb", boolPrefix, strProjectName, lstResult)
 
                             End If
 
@@ -596,7 +596,7 @@ Partial Public Class CodeGen
                             FileList = FileList & vbCrLf & _
                             "                <File"
                             FileList = FileList & vbCrLf & _
-                            "                    RelPath = """ & Replace(strTable3, " ", "_") & "_list.aspx"""
+                            "                    RelPath = """ & Replace(strTable, " ", "_") & "_list.aspx"""
                             FileList = FileList & vbCrLf & _
                             "                    SubType = ""Content"""
                             FileList = FileList & vbCrLf & _
@@ -609,9 +609,9 @@ Partial Public Class CodeGen
                                 FileList = FileList & vbCrLf & _
                                "                <File"
                                 FileList = FileList & vbCrLf & _
-                                "                    RelPath = """ & Replace(strTable3, " ", "_") & "_list.aspx.vb"""
+                                "                    RelPath = """ & Replace(strTable, " ", "_") & "_list.aspx.vb"""
                                 FileList = FileList & vbCrLf & _
-                                "                    DependentUpon = """ & Replace(strTable3, " ", "_") & "_list.aspx"""
+                                "                    DependentUpon = """ & Replace(strTable, " ", "_") & "_list.aspx"""
                                 FileList = FileList & vbCrLf & _
                                 "                    BuildAction = ""Compile"""
                                 FileList = FileList & vbCrLf & _
@@ -622,7 +622,7 @@ Partial Public Class CodeGen
                         ' Only tables that got through every step without an exception are
                         ' recorded. The list is "@"-separated with a trailing "@", for example
                         ' "Customers@Orders@". It feeds the default page and the usage record.
-                        strTableList = strTableList & strTable3 & "@"
+                        strTableList = strTableList & strTable & "@"
 
                     Catch ex As Exception
                         ShowError(ex, "GenerateCode-LoadTables")
@@ -642,15 +642,15 @@ Partial Public Class CodeGen
                 Application.DoEvents()
                 WinMDIMainVb = Get_Win_MDI_VB_Code(strProjectName, _
                                                     WinMDIAddMenuitem, _
-                                                    WinMDIMainInitialize, _
-                                                    WinMDIMainMenuItem, _
                                                     WinMDIMainMenuClick, _
+                                                    WinMDIMainMenuItem, _
+                                                    WinMDIMainInitialize, _
                                                     WinMDIMainDeclare)
                 WriteToFile(WinMDIMainVb, strOutputPath, "MDIForm.vb", boolPrefix, strProjectName, lstResult)
 
                 ' The resource file gets one Modifiers entry per menu item, collected in
-                ' strProTXTFiles.
-                WinMDIMainDesigner = Get_Win_MDI_Code_RESX(strProjectName, strProTXTFiles)
+                ' strMDI_Resx_Items.
+                WinMDIMainDesigner = Get_Win_MDI_Code_RESX(strProjectName, strMDI_Resx_Items)
                 WriteToFile(WinMDIMainDesigner, strOutputPath, "MDIForm.resx", boolPrefix, strProjectName, lstResult)
 
                 FileList = FileList & vbCrLf & _
