@@ -291,7 +291,6 @@ Module P3_UI_Module
         Dim DataLibrary As New DataLib
         Dim DT As DataTable
         Dim iCount As Long
-        Dim NewColumnHeader As ColumnHeader
         Dim NewRow As ListViewItem
         Dim Row As DataRow
 

@@ -142,7 +142,6 @@ Public Class clsCategories
     Public Sub UpdateRecord()
 
         Dim fData As New DataLib
-        Dim dt As DataTable
         Try
 
             Dim strSQL As String

@@ -198,7 +198,6 @@ strSQL &= "'" & FixSQL(m_Fax) & "'"
     Public Sub UpdateRecord()
     Dim objLocalDB As New DataLib
         Dim strSQL As String
-    Dim ds As DataTable
         Try
             strSQL = "UPDATE [Customers] SET "
 strSQL &= "CustomerID = '" & FixSQL(m_CustomerID) & "',"

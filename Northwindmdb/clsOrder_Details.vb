@@ -120,7 +120,6 @@ Public Class clsOrder_Details
 	'' Update Method
 	Public Sub UpdateRecord()
 		Dim objLib As New DataLib()
-		Dim tbl As DataTable
 		Try
 			Dim strSQL As String
 			strSQL = "UPDATE [Order Details] SET "

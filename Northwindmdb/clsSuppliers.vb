@@ -216,7 +216,6 @@ Public Class clsSuppliers
 	Public Sub UpdateRecord()
 		Dim oDataLib As New DataLib
 		Dim strSQL As String   '// Will Hold SQL Statement   
-		Dim dt As DataTable     '// Will Hold Datatable object
 		'//
 		Try
 			'// Create SQL Statement
