@@ -64,14 +64,14 @@ Public Class OrdersList
 
     Sub LoadMainListView()
         Try
-            Dim objDiv As New DataLib
+            Dim dbLib As New DataLib
             Cursor.Current = Cursors.WaitCursor
             Dim strSQL As String
             strSQL = "select OrderID,[CustomerID],[EmployeeID],[OrderDate],[RequiredDate],[ShippedDate],[ShipVia],[Freight],[ShipName],[ShipAddress],[ShipCity],[ShipRegion],[ShipPostalCode],[ShipCountry] from [Orders]"
             LoadListView(lvwOrders, strSQL, ImageList1, 0, 0, True, strKeyName)
             'get the total
             strSQL = "select count(*) as total from [Orders]"
-            Dim objTable As DataTable = objDiv.GetDataTable(strSQL)
+            Dim objTable As DataTable = dbLib.GetDataTable(strSQL)
             ' COUNT(*) always yields exactly one row, so Rows(0) exists even for an empty table.
             ' DataTable column lookup ignores case, so "Total" finds the "total" alias.
             lblTotal.Text = objTable.Rows(0)("Total") & " record(s)"

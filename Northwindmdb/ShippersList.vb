@@ -62,8 +62,8 @@ Public Class ShippersList
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
 
         Try
-            Dim chlTempForm As New Shippers
-            chlTempForm.Show()
+            Dim fForm As New Shippers
+            fForm.Show()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "ShippersList_cmdNew_Click")
         Finally
@@ -77,7 +77,7 @@ Public Class ShippersList
 
         Try
             Dim dt As DataTable
-            Dim chlDB As New DataLib
+            Dim dbLib As New DataLib
             Dim strSQL As String
 
 
@@ -87,7 +87,7 @@ Public Class ShippersList
             LoadListView(lvwShippers, strSQL, ImageList1, 0L, 0D, True, strKeyName)
 
             strSQL = "select count(*) as total from [Shippers]"
-            dt = chlDB.GetDataTable(strSQL)
+            dt = dbLib.GetDataTable(strSQL)
             ' The query names the column "total" but it is read as "Total"; DataTable column
             ' lookup by name falls back to a case-insensitive match.
             lblTotal.Text = dt.Rows(0).Item("Total") & " record(s)"
@@ -113,12 +113,12 @@ Public Class ShippersList
                 Return
             End If
 
-            Dim chlTempForm As New Shippers
+            Dim fForm As New Shippers
 
-            chlTempForm.MdiParent = Me.MdiParent
+            fForm.MdiParent = Me.MdiParent
             ' CLng throws if the Tag is not numeric, and the Catch below reports it.
-            chlTempForm.KeyValue = CLng(lvwShippers.SelectedItems(0).Tag)
-            chlTempForm.Show()
+            fForm.KeyValue = CLng(lvwShippers.SelectedItems(0).Tag)
+            fForm.Show()
 
         Catch ex As Exception
             UIErrorMessage(Me, ex, "ShippersList_cmdDetail_Click")
